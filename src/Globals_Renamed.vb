@@ -3,7 +3,6 @@ Module Globals_Renamed
 
     Public dirty As Boolean = False
 
-    Public Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Integer) As Short
 
 #Region "Output scaling definitions"
     Public Const WU_LOGPIXELSX As Short = 88
@@ -121,6 +120,12 @@ Module Globals_Renamed
     Public Const MOM_BUTTON As Short = 1
     Public Const TOGGLE_BUTTON As Short = 2
 
+    Public Enum outputButtonTypes
+        input = DISABLE_BUTTON
+        tactil = MOM_BUTTON
+        latching = TOGGLE_BUTTON
+    End Enum
+
     Public mousePos, mouseDownPt, mouseUpPt, lineMidPoint As Point
     Public mouseClicked As Short
     Public mouseReleased As Boolean
@@ -139,7 +144,11 @@ Module Globals_Renamed
     Public delay_timeout As Boolean
 
 #Region "API"
-    Public Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
+    Public Const VK_CONTROL As Integer = &H11
+    Public Const VK_LEFT As Integer = &H25
+    Public Const VK_UP As Integer = &H26
+    Public Const VK_RIGHT As Integer = &H27
+    Public Const VK_DOWN As Integer = &H28
     Public Declare Function GetDC Lib "user32" Alias "GetDC" (ByVal hwnd As Integer) As Integer
     Public Declare Function ReleaseDC Lib "user32" Alias "ReleaseDC" (ByVal hwnd As Integer, ByVal hdc As Integer) As Integer
     Public Declare Function GetDeviceCaps Lib "gdi32" Alias "GetDeviceCaps" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer

@@ -159,6 +159,12 @@ End Class
 <Serializable()> Public Class inputPulseClass
     Public fbkPulseVolts() As Double
 
+    Public ReadOnly Property showFdbk() As Boolean
+        Get
+            showFdbk = My.Settings.showFdbk
+        End Get
+    End Property
+
     Private _fdbkColorPen As Color
 
     Public Property fdbkColorPen() As Color

@@ -23,6 +23,9 @@ Partial Class frmMain
         SINGLESHOT
         cw
         funcGen
+        GATE_CW
+        GATE_BW
+        [SINGLE] = SINGLESHOT
     End Enum
 
     Enum editModeValues
@@ -41,6 +44,11 @@ Partial Class frmMain
         mSec
     End Enum
 
+
+    Enum GridTypes
+        LINES
+        DOTS
+    End Enum
 
     Enum UserModes
         Run
@@ -162,7 +170,7 @@ Partial Class frmMain
         With thePulse
             .title = parentPulseTab.Text
             .resolution = _minTimeUnit
-            .frequency = cursorFreq
+            .frequency = _frequency
             .burstCount = 1
             .lineColorPen = My.Settings.defaultLineColor
             .backColor = My.Settings.defaultBkndColor

@@ -19,7 +19,7 @@ Partial Friend Class frmMain
     Public CommonDialog1Font As System.Windows.Forms.FontDialog
     Public CommonDialog1Color As System.Windows.Forms.ColorDialog
     Public CommonDialog1Print As System.Windows.Forms.PrintDialog
-    Private WithEvents tabUserMode As System.Windows.Forms.TabControl
+    Friend WithEvents tabUserMode As System.Windows.Forms.TabControl
     Private WithEvents lblRightTime As System.Windows.Forms.Label
     Private WithEvents Frame1 As System.Windows.Forms.GroupBox
     ''' <summary>
@@ -66,7 +66,7 @@ Partial Friend Class frmMain
     Private WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Private WithEvents EndDrawingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents DeletePointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents InsertPointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InsertPointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     ''' <summary>
     ''' Despite the lbl prefix this is a TextBox, so unlike lblRightTime it accepts typing and
     ''' raises TextBox events such as TextChanged.
@@ -76,7 +76,7 @@ Partial Friend Class frmMain
     Private WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Private WithEvents openFilenameLabel As System.Windows.Forms.ToolStripStatusLabel
     Private WithEvents chkForceEnds As System.Windows.Forms.CheckBox
-    Private WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Private WithEvents PulseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents DeleteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -127,7 +127,7 @@ Partial Friend Class frmMain
     ''' <summary>
     ''' Like Timer1, Timer2 ticks on the UI thread and cannot overlap with other UI event handlers.
     ''' </summary>
-    Private WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Private WithEvents FeedbackLineColorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents SetFeedbackLineColorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents Label17 As System.Windows.Forms.Label

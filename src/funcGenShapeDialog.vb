@@ -5,7 +5,7 @@
 Public Class funcGenShapeDialog
 
     ''' <summary>
-    ''' Mirrors frmMain.PulseObj.funcGenShapes; the load and MouseDown handlers map between the two.
+    ''' Mirrors FuncGen.funcGenShapes; the load and MouseDown handlers map between the two.
     ''' </summary>
     Public Enum shapes
         sine = 0
@@ -33,17 +33,17 @@ Public Class funcGenShapeDialog
             ' Default selection is current shape on frmMain
 
             Select Case .currentPulse.funcGenShape
-                Case frmMain.PulseObj.funcGenShapes.sine
+                Case funcGenShapes.sine
                     sineWaveCheck.Checked = True
                     squareWaveCheck.Checked = False
                     triangleWaveCheck.Checked = False
                     shape = shapes.sine
-                Case frmMain.PulseObj.funcGenShapes.square
+                Case funcGenShapes.SQUAREWAVE
                     sineWaveCheck.Checked = False
                     squareWaveCheck.Checked = True
                     triangleWaveCheck.Checked = False
                     shape = shapes.square
-                Case frmMain.PulseObj.funcGenShapes.triangle
+                Case funcGenShapes.triangle
                     sineWaveCheck.Checked = False
                     squareWaveCheck.Checked = False
                     triangleWaveCheck.Checked = True
@@ -78,7 +78,7 @@ Public Class funcGenShapeDialog
         squareWaveCheck.Checked = False
         triangleWaveCheck.Checked = False
         shape = shapes.sine
-        frmMain.currentPulse.funcGenShape = frmMain.PulseObj.funcGenShapes.sine
+        frmMain.currentPulse.funcGenShape = funcGenShapes.sine
     End Sub
 
     Private Sub squareWaveCheck_MouseDown(ByVal sender As Object _
@@ -88,7 +88,7 @@ Public Class funcGenShapeDialog
         squareWaveCheck.Checked = True
         triangleWaveCheck.Checked = False
         shape = shapes.square
-        frmMain.currentPulse.funcGenShape = frmMain.PulseObj.funcGenShapes.square
+        frmMain.currentPulse.funcGenShape = funcGenShapes.SQUAREWAVE
     End Sub
 
     Private Sub triangleWaveCheck_MouseDown(ByVal sender As Object _
@@ -98,7 +98,7 @@ Public Class funcGenShapeDialog
         squareWaveCheck.Checked = False
         triangleWaveCheck.Checked = True
         shape = shapes.triangle
-        frmMain.currentPulse.funcGenShape = frmMain.PulseObj.funcGenShapes.triangle
+        frmMain.currentPulse.funcGenShape = funcGenShapes.triangle
     End Sub
 
     ''' <summary>

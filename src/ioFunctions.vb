@@ -65,6 +65,17 @@ Partial Module ioFunctions
     Public fbkScale As Double
     Public toggle As Boolean
 
+    ''' <summary>
+    ''' The run modes as ioFunctions names them, with frmMain.runModes' values; recycle is the
+    ''' function-generator mode.
+    ''' </summary>
+    Public Enum RunMode
+        burst = frmMain.runModes.BURST
+        singleShot = frmMain.runModes.SINGLESHOT
+        cw = frmMain.runModes.cw
+        recycle = frmMain.runModes.funcGen
+    End Enum
+
     Public Sub dtPulsein_BufferOverrun(ByVal sender As Object, ByVal eventArgs As GeneralEventArgs)
         If pulseInRunning Then
             Return
@@ -382,7 +393,7 @@ Partial Module ioFunctions
             End Select
         End If
 showEnergy:
-        frmMain.updateEnergyDisplay()
+        frmMain.updateEnergyDisplay(-1)
     End Sub
     Public Sub startRateClock()
         ' Switching the burst counter to HighToLow is the start action here; stopRateClock sets it
