@@ -9,6 +9,7 @@ Public Module WindowsApi
 
     ''' <summary>Blocks the calling thread for the given milliseconds.</summary>
     Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        WatchKeys()
         Thread.Sleep(dwMilliseconds)
     End Sub
 
@@ -16,10 +17,7 @@ Public Module WindowsApi
     ''' Bit &amp;H80 is set while the virtual key is down, as seen by the application's messages.
     ''' </summary>
     Public Function GetKeyState(ByVal nVirtKey As Integer) As Short
-        If Not watching Then
-            watching = True
-            Application.AddMessageFilter(New KeyWatcher())
-        End If
+        WatchKeys()
         Dim vk As Integer = nVirtKey And &HFF
         If vk = Keys.Menu OrElse nVirtKey = Keys.Alt Then
             Return If((Control.ModifierKeys And Keys.Alt) <> 0, &H80S, 0S)
@@ -29,6 +27,16 @@ Public Module WindowsApi
             Return If(keysDown.Contains(vk), &H80S, 0S)
         End SyncLock
     End Function
+
+    ''' <summary>
+    ''' The key messages are watched from the first call on; the program's first call is the
+    ''' splash's Sleep, before any key can reach the main window.
+    ''' </summary>
+    Private Sub WatchKeys()
+        If watching Then Return
+        watching = True
+        Application.AddMessageFilter(New KeyWatcher())
+    End Sub
 
     ''' <summary>Marks a key down or up, as the key messages do.</summary>
     Public Sub SetKeyDown(ByVal vk As Integer, ByVal down As Boolean)
