@@ -1,11 +1,11 @@
 Imports System.Reflection
-Imports RENLAVIO.My
+
 
 ''' <summary>
 ''' Brings a new main window to where frmMain_Load leaves it after the licence check, without the
 ''' check: the licence stand-in always refuses and a refused check ends the process.
 ''' </summary>
-Public Module MainWindow
+Friend Module MainWindow
 
     Public Function Open() As frmMain
         MySettings.Default.Reset()
@@ -19,6 +19,11 @@ Public Module MainWindow
         AddPulse(f, f.tabPulsePlots.SelectedTab)
         set_defaults()
         Run(f, "restoreSettings")
+        ' default.pul's one pulse replaces the first, made before the settings were restored.
+        f.currentPulse.plotArea.Dispose()
+        f.pulseList.Clear()
+        AddPulse(f, f.tabPulsePlots.SelectedTab)
+        f.restorePulse()
         f.hscrlZoom.Value = 0
         f.cmdDrawMode_Click(f.cmdDrawMode(0), EventArgs.Empty)
         f.cmdRunMode(0).PerformClick()
