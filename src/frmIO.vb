@@ -34,7 +34,7 @@ Friend Class frmIO
 
             ElseIf frmMain.userIO.outButton(Index).type = outputButtonTypes.latching Then
                 ' latching type is toggled to the opposite state
-                Call setBit(Index, True)
+                Call setBit(Index, (outputs And 2 ^ Index) = 0)
                 ' The colour is read back from the outputs word after the call, so it shows the
                 ' bit's actual state. Example: Index 3 tests mask 2^3 = 8.
                 cmdLaserOutputState(Index).BackColor = IIf((outputs And 2 ^ Index) <> 0, System.Drawing.Color.Lime, System.Drawing.SystemColors.ControlLightLight)
