@@ -251,7 +251,7 @@ Partial Friend Class frmMain
             Case Keys.Space
                 cmdDrawMode_Click(cmdDrawMode.Item(5), New System.EventArgs())
             Case Keys.S
-                cmdDrawMode_Click(cmdDrawMode.Item(4), New System.EventArgs())
+                cmdDrawMode_Click(cmdDrawMode.Item(5), New System.EventArgs())
 
             Case Keys.Z
 

@@ -971,7 +971,7 @@ Partial Class frmMain
         Me._cmdDrawMode_4.Size = New System.Drawing.Size(80, 26)
         Me._cmdDrawMode_4.TabIndex = 0
         Me._cmdDrawMode_4.Text = "Add pulse"
-        Me.ToolTip1.SetToolTip(Me._cmdDrawMode_4, "Adds a pulse of a typed length and power (S)")
+        Me.ToolTip1.SetToolTip(Me._cmdDrawMode_4, "Adds a pulse of a typed length and power")
         Me._cmdDrawMode_4.UseVisualStyleBackColor = False
         '
         '_cmdDrawMode_5
@@ -983,7 +983,7 @@ Partial Class frmMain
         Me._cmdDrawMode_5.Size = New System.Drawing.Size(80, 26)
         Me._cmdDrawMode_5.TabIndex = 1
         Me._cmdDrawMode_5.Text = "Add space"
-        Me.ToolTip1.SetToolTip(Me._cmdDrawMode_5, "Adds a zero-power space of a typed length (Space)")
+        Me.ToolTip1.SetToolTip(Me._cmdDrawMode_5, "Adds a zero-power space of a typed length (Space or S)")
         Me._cmdDrawMode_5.UseVisualStyleBackColor = False
         '
         '_cmdDrawMode_3
