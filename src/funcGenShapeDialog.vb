@@ -102,8 +102,8 @@ Public Class funcGenShapeDialog
     End Sub
 
     ''' <summary>
-    ''' Returns False after showing a message when the amplitude or offset does not parse or the
-    ''' frequency is not above zero.
+    ''' Returns False after showing a message when the frequency, amplitude or offset does not
+    ''' parse or the frequency is not above zero.
     ''' </summary>
     Public Function createWaveform() As Boolean
         ' Purpose:  Take parameters from the dialog box and stick them into a waveform
@@ -124,6 +124,9 @@ Public Class funcGenShapeDialog
                 MsgBox("Freq must be > 0", MsgBoxStyle.OkOnly, "Waveform failed")
                 Return False
             End If
+        Else
+            MsgBox("Freq value is invalid", MsgBoxStyle.OkOnly, "Waveform failed")
+            Return False
         End If
 
         ' Each value goes into currentPulse as soon as it parses, so a rejected offset leaves the
