@@ -306,8 +306,9 @@ Partial Friend Class frmMain
                 DeltaP = (.endPwr - .startPwr) / (.numPulses - 1)
             End If
             If (.pw > 0) And (.endPw > 0) Then
-                ' Same stepping for pulse width, from pw to endPw across the train.
-                DeltaPw = (.endPw - .pw) / (.numPulses - 1)
+                ' Same stepping for pulse width, from pw to endPw across the train. A single pulse
+                ' takes pw, with no step.
+                DeltaPw = (.endPw - .pw) / Math.Max(1, .numPulses - 1)
             End If
             For i As Integer = 0 To .numPulses - 1
                 ' The first pulse rises straight from the existing last point. Later pulses start
