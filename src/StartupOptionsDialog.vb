@@ -23,7 +23,8 @@ Public Class StartupOptionsDialog
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        ' Restore the original settings.
+        ' Restore the original settings, and the window's locking if the dialog changed it.
+        If My.Settings.lockEditing <> oldLock Then frmMain.setEditLocking(oldLock)
         With My.Settings
             .startupInTrigMode = oldTrig
             .startupInRunMode = oldRun
