@@ -158,9 +158,10 @@ Friend Module FuncGen
         minError = 1.0
 
         n = CInt(samplesPerChannel / 2)
+        Dim startLength As Integer = samplesPerChannel
         ' Scans lengths from half the starting length up to one less than it; strict less-than
         ' keeps the shortest length on a tie.
-        Do While n < samplesPerChannel
+        Do While n < startLength
             m = CInt(n * nfactor + 0.5)
             error1 = Math.Abs((n * nfactor) - m)
 
