@@ -583,8 +583,8 @@ Partial Friend Class frmMain
             PrintLine(fileRef, Str(currentPulse.resolution) & " uSec's per sample")
 
             Dim vWatts As Single, i As Integer
-            ' Rows 0 to rawPtr are written, so fbkPulseVolts must hold at least rawPtr + 1 values.
-            For i = 0 To rawPtr
+            ' One row for each captured feedback sample.
+            For i = 0 To UBound(currentPulse.fdbkPulse.fbkPulseVolts)
                 vWatts = CSng(My.Settings.fdbkWattsPerVolt * currentPulse.fdbkPulse.fbkPulseVolts(i))
                 ' This format drops the leading zero, so 0.5 is written as .5000.
                 PrintLine(fileRef, VB6.Format(vWatts, "#.0000"))
