@@ -93,6 +93,9 @@ Partial Friend Class frmMain
                 If My.Settings.lastFileName <> "" Then
                     Deserialize(My.Settings.lastFileName)
                 Else
+                    ' The pulse made before the settings were restored gives way to a new one.
+                    currentPulse.plotArea.Dispose()
+                    pulseList.Clear()
                     createNewPulse(tabPulsePlots.SelectedTab)
                     restorePulse()
                 End If
