@@ -480,7 +480,7 @@ Partial Friend Class frmMain
     End Sub
 
     Public Sub updateTimeLabels()
-        lblLeftTime.Text = Format(CSng(hscrlTimeLine.Value * timeScale), timeFormat) & Environment.NewLine & timeLabel
+        lblLeftTime.Text = Format(CSng(hscrlTimeLine.Value / xScale * timeScale), timeFormat) & Environment.NewLine & timeLabel
         lblLeftTime.Left = CInt(tabPulsePlots.Location.X - (lblLeftTime.Width / 2))
         lblRightTime.Text = Format(((currentPulse.plotArea.Bounds.Width - 5 + hscrlTimeLine.Value) / xScale * timeScale), timeFormat) & Environment.NewLine & timeLabel
         lblRightTime.Visible = True

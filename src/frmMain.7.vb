@@ -297,7 +297,7 @@ finishEdit:
         Dim allegedCurrentControl As System.Windows.Forms.Control
         ' disp_uSecScale 0 shows the resolution as is. Any other value scales it by 0.001.
         Dim gridSizeLabel As Double = currentPulse.resolution * IIf(currentPulse.disp_uSecScale = 0, 1, 0.001)
-        tbGridTime.Text = String.Format("{0:F}", gridSizeLabel)
+        tbGridTime.Text = String.Format("{0:F3}", gridSizeLabel)
         allegedCurrentControl = Me.ActiveControl
         ' Focusing the box runs numericTb_Enter, which sets tbHasFocus. Moving focus back runs
         ' numericTb_Leave, which parses the new text and applies the grid size.
