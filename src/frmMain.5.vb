@@ -521,11 +521,10 @@ Partial Friend Class frmMain
     Private Sub cbPulseInGain_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cbPulseInGain.Validating
         If IsInitializing Then Exit Sub
         Dim Cancel As Boolean = eventArgs.Cancel
-        ' Gain doubles per list entry: index 0 to 3 gives 1, 2, 4 and 8. Full-scale voltage drops
-        ' by 1.25 per entry: 4.0, 2.75, 1.5 and 0.25. With no selection (index -1) the expressions
-        ' give 0.5 and 5.25.
+        ' Gain doubles per list entry: index 0 to 3 gives 1, 2, 4 and 8, and the full scale is 10
+        ' volts over the gain (10, 5, 2.5 and 1.25), as restoreSettings sets it.
         My.Settings.pulseInGain = 2 ^ cbPulseInGain.SelectedIndex
-        _pulseInFSV = 4.0 - (cbPulseInGain.SelectedIndex * 1.25)
+        _pulseInFSV = 10.0 / (2 ^ cbPulseInGain.SelectedIndex)
         My.Settings.pulseInFSV = _pulseInFSV
         ' The event is never cancelled here; the incoming Cancel value is passed back unchanged.
         eventArgs.Cancel = Cancel
