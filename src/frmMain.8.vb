@@ -275,7 +275,8 @@ Partial Class frmMain
         Dim thePage As TabPage
 
 
-        For Each thePage In tabPulsePlots.TabPages
+        ' A copy of the pages: each pass removes one from the control.
+        For Each thePage In New ArrayList(tabPulsePlots.TabPages)
             tabPulsePlots.SelectedTab = thePage
             currentPulse = pulseList(tabPulsePlots.SelectedIndex)
             deleteActivePulsePage()
