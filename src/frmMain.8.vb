@@ -301,6 +301,7 @@ Partial Class frmMain
     End Sub
 
     Private Sub ContextMenuStrip2_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripDropDownClosingEventArgs) Handles ContextMenuStrip2.Closing
+        tabPulsePlots.SelectedTab.Text = ToolStripTextBox1.Text
         currentPulse.title = ToolStripTextBox1.Text
         dirty = True
     End Sub
