@@ -352,7 +352,7 @@ Partial Class frmMain
         dlg.AllowFullOpen = True
         dlg.ShowHelp = True
         dlg.Color = startingColor
-        Dim tempColors(16) As Integer
+        Dim tempColors(15) As Integer
         customColorsStr = Split(My.Settings.customColorsArray, ",", 16)
         If UBound(customColorsStr) > 0 Then
             For x = 0 To UBound(customColorsStr)
