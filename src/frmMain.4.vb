@@ -542,7 +542,7 @@ Partial Friend Class frmMain
             theSaveFile.WriteLine("Time" & vbTab & "Power" & vbTab & "Volts")
 
             For Each pulsePt In currentPulse.pulse
-                scaledTimeStr = Format$(pulsePt.time * timeScale, IIf(currentPulse.disp_uSecScale, "0", "0.000"))
+                scaledTimeStr = Format$(pulsePt.time * timeScale, IIf(currentPulse.disp_uSecScale = 0, "0", "0.000"))
                 powerStr = Format$(pulsePt.power, "0")
                 voltsStr = Format$(pulsePt.volts, "0.000000")
                 theSaveFile.WriteLine(scaledTimeStr & vbTab & powerStr & vbTab & voltsStr)
@@ -583,8 +583,7 @@ Partial Friend Class frmMain
             PrintLine(fileRef, Str(currentPulse.resolution) & " uSec's per sample")
 
             Dim vWatts As Single, i As Integer
-            ' Rows 0 to rawPtr are written, so fbkPulseVolts must hold at least rawPtr + 1 values.
-            For i = 0 To rawPtr
+            For i = 0 To UBound(currentPulse.fdbkPulse.fbkPulseVolts)
                 vWatts = CSng(My.Settings.fdbkWattsPerVolt * currentPulse.fdbkPulse.fbkPulseVolts(i))
                 ' This format drops the leading zero, so 0.5 is written as .5000.
                 PrintLine(fileRef, VB6.Format(vWatts, "#.0000"))
