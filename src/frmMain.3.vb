@@ -171,9 +171,9 @@ Partial Friend Class frmMain
 
         Select Case reply
             Case MsgBoxResult.Yes 'save
-                ' A file named default.rpg in the startup folder, matched case-insensitively, is
-                ' always saved through Save As.
-                If String.Compare(My.Settings.lastFileName, Application.StartupPath & "\default.rpg", True) = 0 Then
+                ' The default.pul beside the program, matched case-insensitively, is always saved
+                ' through Save As.
+                If String.Compare(My.Settings.lastFileName, Application.StartupPath & "\default.pul", True) = 0 Then
                     If Not saveAs() Then
                         Return 0
                     End If
