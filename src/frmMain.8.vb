@@ -275,7 +275,8 @@ Partial Class frmMain
         Dim thePage As TabPage
 
 
-        For Each thePage In tabPulsePlots.TabPages
+        ' A copy of the pages: each pass removes one from the control.
+        For Each thePage In New ArrayList(tabPulsePlots.TabPages)
             tabPulsePlots.SelectedTab = thePage
             currentPulse = pulseList(tabPulsePlots.SelectedIndex)
             deleteActivePulsePage()
@@ -300,6 +301,7 @@ Partial Class frmMain
     End Sub
 
     Private Sub ContextMenuStrip2_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripDropDownClosingEventArgs) Handles ContextMenuStrip2.Closing
+        tabPulsePlots.SelectedTab.Text = ToolStripTextBox1.Text
         currentPulse.title = ToolStripTextBox1.Text
         dirty = True
     End Sub
@@ -350,7 +352,7 @@ Partial Class frmMain
         dlg.AllowFullOpen = True
         dlg.ShowHelp = True
         dlg.Color = startingColor
-        Dim tempColors(16) As Integer
+        Dim tempColors(15) As Integer
         customColorsStr = Split(My.Settings.customColorsArray, ",", 16)
         If UBound(customColorsStr) > 0 Then
             For x = 0 To UBound(customColorsStr)
