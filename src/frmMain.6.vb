@@ -351,7 +351,7 @@ Partial Friend Class frmMain
     ' set energy label for on-screen display...
     ' also compute value of global dutyCycle...
 
-    Public Sub updateEnergyDisplay(ByRef E As Decimal)
+    Public Sub updateEnergyDisplay(ByVal E As Decimal)
         Dim avgPwr As Decimal
         Dim t As Double
         ' Gated run modes have no per-pulse energy, so all three readings show n/a.
@@ -361,8 +361,7 @@ Partial Friend Class frmMain
             lblDutyCycle.Text = "n/a"
         Else
             If E >= 0 Then
-                ' E arrives in microjoules and is converted to joules in place. It is passed
-                ' ByRef, so the caller's variable also holds joules afterwards.
+                ' E arrives in microjoules and is converted to joules.
                 E *= 0.000001
                 If E < 1 Then
                     Me.lblJoules.Text = Format(E, "#.000 J ")

@@ -318,8 +318,10 @@ Public Class BoardTests
         MainWindow.Run(f, "pointData_Leave", f.tbSetFrequency, EventArgs.Empty)
         Dim duty = MainWindow.Part(Of ToolStripStatusLabel)(f, "lblDutyCycle")
         Assert.That(duty.BackColor, [Is].EqualTo(Color.OrangeRed))
+        Dim joules = MainWindow.Part(Of ToolStripStatusLabel)(f, "lblJoules").Text
 
         duty.PerformClick()
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblJoules").Text, [Is].EqualTo(joules))
         ' One percent under the one-shot's 90 % of a 998 µs period.
         Assert.That(f.tbSetFrequency.Text, [Is].EqualTo("891.78"))
         Assert.That(duty.Text, [Is].EqualTo("89.00%"))
