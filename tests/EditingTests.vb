@@ -13,7 +13,7 @@ Public Class EditingTests
 
     <TearDown>
     Public Sub CloseWindow()
-        CtrlDown(False)
+        MainWindow.HoldControl(False)
         For Each vk In {VK_LEFT, VK_RIGHT, VK_UP, VK_DOWN}
             WindowsApi.SetKeyDown(vk, False)
         Next
@@ -33,21 +33,6 @@ Public Class EditingTests
     Private Function Points() As String
         Return String.Join(" ", From p In f.currentPulse.pulse Select String.Format("{0},{1}{2}", p.time, p.power, If(p.inSelection, "*", "")))
     End Function
-
-    ''' <summary>Mono's own keyboard state, which Control.ModifierKeys and so the Ctrl test read.</summary>
-    Private Shared Sub CtrlDown(ByVal down As Boolean)
-        Const flags = System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic
-        Dim keyboard = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", flags).GetValue(Nothing)
-        Dim table = CType(keyboard.GetType().GetField("key_state_table", flags).GetValue(keyboard), Byte())
-        table(Keys.ControlKey) = If(down, &H80, 0)
-    End Sub
-
-    ''' <summary>A key as the form previews it; an arrow is also marked down for GetKeyState.</summary>
-    Private Sub Key(ByVal k As Keys, Optional ByVal arrow As Integer = 0)
-        If arrow <> 0 Then WindowsApi.SetKeyDown(arrow, True)
-        MainWindow.Run(f, "frmMain_KeyDown", f, New KeyEventArgs(k))
-        If arrow <> 0 Then WindowsApi.SetKeyDown(arrow, False)
-    End Sub
 
     ''' <summary>A mouse event on the plot at the pixel of the given time and power.</summary>
     Private Sub Mouse(ByVal name As String, ByVal button As MouseButtons, ByVal time As Integer, ByVal power As Integer)
@@ -88,7 +73,7 @@ Public Class EditingTests
                                    MainWindow.Run(f, "pointData_KeyDown", f.tbHasFocus, New KeyEventArgs(Keys.Escape))
                                Else
                                    f.tbHasFocus.Text = text
-                                   Key(Keys.Enter)
+                                   MainWindow.Press(f, Keys.Enter)
                                End If
                            End Sub
         t.Start()
@@ -98,7 +83,7 @@ Public Class EditingTests
     Private Sub TypeInto(ByVal box As TextBox, ByVal text As String)
         box.Focus()
         box.Text = text
-        Key(Keys.Enter)
+        MainWindow.Press(f, Keys.Enter)
     End Sub
 
     Private Function Item(ByVal name As String) As ToolStripMenuItem
@@ -111,13 +96,13 @@ Public Class EditingTests
     Public Sub ClickAndCtrlClickSelectAndTheDeleteKeyRemoves()
         Trapezoid()
         Click(100, 40)
-        CtrlDown(True)
+        MainWindow.HoldControl(True)
         Click(200, 40)
         Click(300, 0)
         Click(300, 0)
-        CtrlDown(False)
+        MainWindow.HoldControl(False)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40* 200,40* 300,0"))
-        Key(Keys.Delete)
+        MainWindow.Press(f, Keys.Delete)
         Assert.That(Points(), [Is].EqualTo("0,0* 300,0"))
     End Sub
 
@@ -153,11 +138,11 @@ Public Class EditingTests
     Public Sub ArrowKeysMoveTheSelectionAndShiftTakesAGridStep()
         Trapezoid()
         Click(200, 40)
-        Key(Keys.Right, VK_RIGHT)
+        MainWindow.Press(f, Keys.Right, VK_RIGHT)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 202,40* 300,0"))
-        Key(Keys.Up Or Keys.Shift, VK_UP)
+        MainWindow.Press(f, Keys.Up Or Keys.Shift, VK_UP)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 202,50* 300,0"))
-        Key(Keys.Right Or Keys.Shift, VK_RIGHT)
+        MainWindow.Press(f, Keys.Right Or Keys.Shift, VK_RIGHT)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 300,50* 300,0"), "no further than the next point")
     End Sub
 
@@ -165,7 +150,7 @@ Public Class EditingTests
     Public Sub InsertKeyAndThePlotMenuInsertAndDeletePoints()
         Trapezoid()
         Click(200, 40)
-        Key(Keys.Insert)
+        MainWindow.Press(f, Keys.Insert)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 150,40* 200,40 300,0"))
         Mouse("MouseDown", MouseButtons.Right, 250, 90)
         Assert.That(Item("DeletePointToolStripMenuItem").Enabled And Item("InsertPointToolStripMenuItem").Enabled)
@@ -217,7 +202,7 @@ Public Class EditingTests
         Click(100, 50)
         Mouse("MouseMove", MouseButtons.None, 200, 0)
         f.currentPulse.plotArea.Refresh()
-        Key(Keys.Escape)
+        MainWindow.Press(f, Keys.Escape)
         Assert.That(f.sketching, [Is].False)
         Assert.That(f.editMode, [Is].EqualTo(frmMain.editModeValues.EDIT))
         Assert.That(Points(), [Is].EqualTo("0,0 100,50 200,0*"))
@@ -256,9 +241,9 @@ Public Class EditingTests
         QueueTyping("50")
         f.cmdDrawMode(5).PerformClick()
         QueueTyping("30")
-        Key(Keys.Space)
+        MainWindow.Press(f, Keys.Space)
         QueueTyping("20", "10")
-        Key(Keys.S)
+        MainWindow.Press(f, Keys.S)
         Assert.That(Points(), [Is].EqualTo("0,0 50,0 80,0 100,0*"))
     End Sub
 
@@ -280,17 +265,17 @@ Public Class EditingTests
         f.cmdNextPrev(1).PerformClick()
         f.cmdNextPrev(0).PerformClick()
         Assert.That(Points(), [Is].EqualTo("0,0 100,40* 200,40 300,0"))
-        Key(Keys.PageDown)
+        MainWindow.Press(f, Keys.PageDown)
         Assert.That(f.tbDataPoint.Text, [Is].EqualTo("2"))
-        Key(Keys.PageUp)
+        MainWindow.Press(f, Keys.PageUp)
         Assert.That(f.tbDataPoint.Text, [Is].EqualTo("1"))
-        Key(Keys.End)
+        MainWindow.Press(f, Keys.End)
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 200,40 300,0*"))
-        Key(Keys.Home)
-        Key(Keys.PageDown Or Keys.Shift)
-        Key(Keys.PageDown Or Keys.Shift)
+        MainWindow.Press(f, Keys.Home)
+        MainWindow.Press(f, Keys.PageDown Or Keys.Shift)
+        MainWindow.Press(f, Keys.PageDown Or Keys.Shift)
         Assert.That(Points(), [Is].EqualTo("0,0* 100,40* 200,40* 300,0"))
-        Key(Keys.PageUp Or Keys.Shift)
+        MainWindow.Press(f, Keys.PageUp Or Keys.Shift)
         Assert.That(Points(), [Is].EqualTo("0,0* 100,40* 200,40 300,0"), "moving back shrinks the selection")
     End Sub
 
@@ -324,7 +309,7 @@ Public Class EditingTests
         Trapezoid()
         f.currentPulse.pulse(2).power = 60
         Click(100, 40)
-        Key(Keys.PageDown Or Keys.Shift)
+        MainWindow.Press(f, Keys.PageDown Or Keys.Shift)
         Assert.That(f.tbDataPoint.Text, [Is].EqualTo(" 1 ... 2"))
         Assert.That(f.tbWattageSet.Text, [Is].EqualTo(" 60"))
         TypeInto(f.tbWattageSet, "80")
@@ -338,7 +323,7 @@ Public Class EditingTests
     Public Sub CopyPasteAndUndo()
         Trapezoid()
         Click(100, 40)
-        Key(Keys.PageDown Or Keys.Shift)
+        MainWindow.Press(f, Keys.PageDown Or Keys.Shift)
         Item("mnuCopy").PerformClick()
         Item("mnuPaste").PerformClick()
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 200,40 300,0 400,40"))
@@ -370,7 +355,7 @@ Public Class EditingTests
     Public Sub PasteMultiplePastesTheTypedNumberOfCopies()
         Trapezoid()
         Click(100, 40)
-        Key(Keys.PageDown Or Keys.Shift)
+        MainWindow.Press(f, Keys.PageDown Or Keys.Shift)
         Item("mnuCopy").PerformClick()
         Dim t As New Timer With {.Interval = 50}
         typing.Add(t)
@@ -393,8 +378,8 @@ Public Class EditingTests
         MySettings.Default.undoMaxSize = 2
         Trapezoid()
         For i = 1 To 3
-            Key(Keys.End)
-            Key(Keys.Delete)
+            MainWindow.Press(f, Keys.End)
+            MainWindow.Press(f, Keys.Delete)
         Next
         For i = 1 To 3
             Item("mnuUndo").PerformClick()

@@ -74,6 +74,21 @@ Friend Module MainWindow
         Return GetType(frmMain).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, args)
     End Function
 
+    ''' <summary>A key as the window previews it; an arrow is also marked down for GetKeyState.</summary>
+    Public Sub Press(ByVal f As frmMain, ByVal k As Keys, Optional ByVal arrow As Integer = 0)
+        If arrow <> 0 Then WindowsApi.SetKeyDown(arrow, True)
+        Run(f, "frmMain_KeyDown", f, New KeyEventArgs(k))
+        If arrow <> 0 Then WindowsApi.SetKeyDown(arrow, False)
+    End Sub
+
+    ''' <summary>Holds Control down as Mono's keyboard state sees it (Control.ModifierKeys, so the Ctrl test).</summary>
+    Public Sub HoldControl(ByVal down As Boolean)
+        Const flags = BindingFlags.Static Or BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim keyboard = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", flags).GetValue(Nothing)
+        Dim table = CType(keyboard.GetType().GetField("key_state_table", flags).GetValue(keyboard), Byte())
+        table(Keys.ControlKey) = If(down, &H80, 0)
+    End Sub
+
     ''' <summary>One of the window's private controls.</summary>
     Public Function Part(Of T)(ByVal f As frmMain, ByVal name As String) As T
         Return CType(GetType(frmMain).GetField("_" & name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), T)

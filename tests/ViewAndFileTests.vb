@@ -26,10 +26,6 @@ Public Class ViewAndFileTests
         If System.IO.File.Exists(temp) Then System.IO.File.Delete(temp)
     End Sub
 
-    Private Function Part(Of T)(ByVal name As String) As T
-        Return MainWindow.Part(Of T)(f, name)
-    End Function
-
     ''' <summary>Gives the current pulse these (time, watts) points.</summary>
     Private Sub Shape(ByVal ParamArray timeAndWatts() As Integer)
         f.currentPulse.pulse.Clear()
@@ -50,19 +46,6 @@ Public Class ViewAndFileTests
     ''' <summary>Clicks a check box (CheckBox has no PerformClick).</summary>
     Private Shared Sub Click(ByVal box As CheckBox)
         GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
-    End Sub
-
-    Private Sub Key(ByVal keyData As Keys)
-        MainWindow.Run(f, "frmMain_KeyDown", f, New KeyEventArgs(keyData))
-    End Sub
-
-    ''' <summary>Holds Control down as Mono's keyboard state sees it (Control.ModifierKeys).</summary>
-    Private Shared Sub HoldControl(ByVal down As Boolean)
-        Dim flags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        Dim x11 = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
-        Dim keyboard = x11.GetField("Keyboard", flags).GetValue(Nothing)
-        Dim table = CType(keyboard.GetType().GetField("key_state_table", flags).GetValue(keyboard), Byte())
-        table(Keys.ControlKey) = If(down, &H80, 0)
     End Sub
 
     ''' <summary>Answers the next modal dialog once it is up; a dialog the answer leaves open is cancelled.</summary>
@@ -135,12 +118,12 @@ Public Class ViewAndFileTests
     Public Sub GridTurnsOffAndShowsDotsFromTheSetupTabMenusAndKeys()
         Click(f.chkLineGrid)
         Assert.That(MySettings.Default.gridOn, [Is].False)
-        Key(Keys.G)
+        MainWindow.Press(f, Keys.G)
         Assert.That(f.chkLineGrid.Checked And MySettings.Default.gridOn, [Is].True)
-        Part(Of ToolStripMenuItem)("mnuDotGrid").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "mnuDotGrid").PerformClick()
         Assert.That(_gridDisplayType, [Is].EqualTo(1))
         Assert.That(MySettings.Default.gridDisplayType, [Is].EqualTo(1))
-        Assert.That(Part(Of ToolStripMenuItem)("mnuLineGrid").Checked, [Is].False)
+        Assert.That(MainWindow.Part(Of ToolStripMenuItem)(f, "mnuLineGrid").Checked, [Is].False)
     End Sub
 
     <Test>
@@ -161,7 +144,7 @@ Public Class ViewAndFileTests
         f.tabUserMode.SelectTab(1)
         f.currentPulse.resolution = 4
         Shape(0, 0, 3, 50, 9, 50, 14, 0)
-        Part(Of ToolStripMenuItem)("RebuildToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "RebuildToolStripMenuItem").PerformClick()
         Assert.That(f.currentPulse.pulse.ConvertAll(Function(p) p.time), [Is].EqualTo({0, 4, 8, 16}))
         Assert.That(_gridSizeTime, [Is].EqualTo(4))
     End Sub
@@ -171,7 +154,7 @@ Public Class ViewAndFileTests
         f.tabUserMode.SelectTab(1)
         f._optUnits_1.PerformClick()
         f.currentPulse.resolution = 25
-        Click(Part(Of CheckBox)("autoTimeGridCheck"))
+        Click(MainWindow.Part(Of CheckBox)(f, "autoTimeGridCheck"))
         Assert.That(_gridSizeTime, [Is].EqualTo(25))
     End Sub
 
@@ -179,7 +162,7 @@ Public Class ViewAndFileTests
     Public Sub ForcingTheEndsToZeroDropsTheLastPoint()
         f.tabUserMode.SelectTab(1)
         Shape(0, 0, 100, 50, 200, 50)
-        Click(Part(Of CheckBox)("chkForceEnds"))
+        Click(MainWindow.Part(Of CheckBox)(f, "chkForceEnds"))
         Assert.That(MySettings.Default.forceEndsToZero, [Is].True)
         Assert.That(f.currentPulse.lastPt.power, [Is].EqualTo(0))
     End Sub
@@ -189,14 +172,14 @@ Public Class ViewAndFileTests
         Shape(0, 0, 0, 50, 1000, 50, 1000, 0)
         f.cmdFit(0).PerformClick()
         Assert.That(xScale, [Is].EqualTo(0.4).Within(0.000001))
-        Key(Keys.Z)
+        MainWindow.Press(f, Keys.Z)
         Assert.That(f.hscrlZoom.Value, [Is].EqualTo(6))
         Assert.That(xScale, [Is].EqualTo(0.64).Within(0.000001))
         f.hscrlTimeLine.Value = 64
         MainWindow.Run(f, "hscrlTimeLine_Scroll", f.hscrlTimeLine, New ScrollEventArgs(ScrollEventType.EndScroll, 64))
-        Assert.That(Part(Of TextBox)("lblLeftTime").Text, [Is].EqualTo("100" & Environment.NewLine & "µSec"))
-        Assert.That(Part(Of Label)("lblRightTime").Text, [Is].EqualTo("733" & Environment.NewLine & "µSec"))
-        Key(Keys.Z Or Keys.Shift)
+        Assert.That(MainWindow.Part(Of TextBox)(f, "lblLeftTime").Text, [Is].EqualTo("100" & Environment.NewLine & "µSec"))
+        Assert.That(MainWindow.Part(Of Label)(f, "lblRightTime").Text, [Is].EqualTo("733" & Environment.NewLine & "µSec"))
+        MainWindow.Press(f, Keys.Z Or Keys.Shift)
         Assert.That(xScale, [Is].EqualTo(0.32).Within(0.000001))
         f.cmdFit(1).PerformClick()
         Assert.That(xScale, [Is].EqualTo(1))
@@ -254,22 +237,22 @@ Public Class ViewAndFileTests
     Public Sub DeletingAPulseLeavesTheOtherOnItsTab()
         Dim first = f.currentPulse
         SecondPulse()
-        Dim menu = Part(Of ToolStripMenuItem)("PulseToolStripMenuItem")
+        Dim menu = MainWindow.Part(Of ToolStripMenuItem)(f, "PulseToolStripMenuItem")
         MainWindow.Run(f, "PulseToolStripMenuItem_MouseDown", menu, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        Part(Of ToolStripMenuItem)("DeleteToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "DeleteToolStripMenuItem").PerformClick()
         Assert.That(f.tabPulsePlots.TabCount, [Is].EqualTo(1))
         Assert.That(f.pulseList, [Is].EqualTo({first}))
         Assert.That(f.currentPulse, [Is].SameAs(first))
         Assert.That(dirty, [Is].True)
         MainWindow.Run(f, "PulseToolStripMenuItem_MouseDown", menu, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        Assert.That(Part(Of ToolStripMenuItem)("DeleteToolStripMenuItem").Enabled, [Is].False)
+        Assert.That(MainWindow.Part(Of ToolStripMenuItem)(f, "DeleteToolStripMenuItem").Enabled, [Is].False)
     End Sub
 
     <Test>
     Public Sub DeletingTheFirstPulseLeavesTheSecond()
         Dim second = SecondPulse()
         f.tabPulsePlots.SelectedIndex = 0
-        Part(Of ToolStripMenuItem)("DeleteToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "DeleteToolStripMenuItem").PerformClick()
         Assert.That(f.pulseList, [Is].EqualTo({second}))
         Assert.That(f.currentPulse, [Is].SameAs(second))
         Assert.That(f.tabPulsePlots.SelectedTab.Text, [Is].EqualTo("Pulse 2"))
@@ -279,18 +262,18 @@ Public Class ViewAndFileTests
     Public Sub NoNewPulseTabPastTheMostAFileHolds()
         MySettings.Default.maxPulsesPerFile = 2
         SecondPulse()
-        MainWindow.Run(f, "PulseToolStripMenuItem_MouseDown", Part(Of ToolStripMenuItem)("PulseToolStripMenuItem"), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        Assert.That(Part(Of ToolStripMenuItem)("NewToolStripMenuItem").Enabled, [Is].False)
+        MainWindow.Run(f, "PulseToolStripMenuItem_MouseDown", MainWindow.Part(Of ToolStripMenuItem)(f, "PulseToolStripMenuItem"), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.That(MainWindow.Part(Of ToolStripMenuItem)(f, "NewToolStripMenuItem").Enabled, [Is].False)
     End Sub
 
     <Test>
     Public Sub DoubleClickingATabRenamesThePulse()
         MainWindow.Run(f, "tabPulsePlots_DoubleClick", f.tabPulsePlots, EventArgs.Empty)
-        Dim box = Part(Of ToolStripTextBox)("ToolStripTextBox1")
+        Dim box = MainWindow.Part(Of ToolStripTextBox)(f, "ToolStripTextBox1")
         Assert.That(box.Text, [Is].EqualTo("Pulse 1"))
         box.Text = "Alpha"
         ' Enter in the box: Mono's menu takes it as a click on the box and closes.
-        Part(Of ContextMenuStrip)("ContextMenuStrip2").Close(ToolStripDropDownCloseReason.ItemClicked)
+        MainWindow.Part(Of ContextMenuStrip)(f, "ContextMenuStrip2").Close(ToolStripDropDownCloseReason.ItemClicked)
         Assert.That(f.tabPulsePlots.SelectedTab.Text, [Is].EqualTo("Alpha"))
         Assert.That(f.currentPulse.title, [Is].EqualTo("Alpha"))
     End Sub
@@ -299,22 +282,22 @@ Public Class ViewAndFileTests
     Public Sub ControlArrowsStepThroughThePulseTabsAndWrapAround()
         Dim first = f.currentPulse
         Dim second = SecondPulse()
-        HoldControl(True)
+        MainWindow.HoldControl(True)
         Try
-            Key(Keys.Control Or Keys.Right)
+            MainWindow.Press(f, Keys.Control Or Keys.Right)
             Assert.That(f.tabPulsePlots.SelectedIndex, [Is].EqualTo(0))
             Assert.That(f.currentPulse, [Is].SameAs(first))
-            Key(Keys.Control Or Keys.Left)
+            MainWindow.Press(f, Keys.Control Or Keys.Left)
             Assert.That(f.currentPulse, [Is].SameAs(second))
         Finally
-            HoldControl(False)
+            MainWindow.HoldControl(False)
         End Try
     End Sub
 
     <Test>
     Public Sub EachPulseKeepsItsOwnNotes()
         Dim second = SecondPulse()
-        Dim notes = Part(Of TextBox)("tbNotes")
+        Dim notes = MainWindow.Part(Of TextBox)(f, "tbNotes")
         TypeInto(notes, "second's")
         f.tabPulsePlots.SelectedIndex = 0
         Assert.That(notes.Text, [Is].Empty)
@@ -344,7 +327,7 @@ Public Class ViewAndFileTests
             Assert.That(saved.pulse(1).location, [Is].EqualTo(New Point(100, 50)))
         End Using
         Assert.That(dirty, [Is].False)
-        Assert.That(Part(Of ToolStripStatusLabel)("openFilenameLabel").Text, [Is].EqualTo(System.IO.Path.GetFileName(temp)))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "openFilenameLabel").Text, [Is].EqualTo(System.IO.Path.GetFileName(temp)))
     End Sub
 
     <Test>
@@ -383,16 +366,16 @@ Public Class ViewAndFileTests
     Public Sub ThePulseExportsInWattsVoltsAndVectors()
         Shape(0, 0, 0, 50, 10, 50, 10, 0)
         SaveAs(temp)
-        Part(Of ToolStripMenuItem)("InWattsToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "InWattsToolStripMenuItem").PerformClick()
         Dim watts = Lines()
         Assert.That(watts(0), [Does].StartWith("Power data points (in watts) for: Pulse 1"))
         Assert.That(watts(2), [Is].EqualTo(" 2 uSec's per sample"))
         Assert.That(watts.Skip(4), [Is].EqualTo({"0.0", "50.0", "50.0", "50.0", "50.0", "0.0", "0.0"}))
         SaveAs(temp)
-        Part(Of ToolStripMenuItem)("InVoltsToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "InVoltsToolStripMenuItem").PerformClick()
         Assert.That(Lines()(3), [Is].EqualTo("5.000000"))
         SaveAs(temp)
-        Part(Of ToolStripMenuItem)("InVectorsToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "InVectorsToolStripMenuItem").PerformClick()
         Assert.That(Lines().Skip(3), [Is].EqualTo({"Time" & vbTab & "Power" & vbTab & "Volts", "0" & vbTab & "0" & vbTab & "0.000000",
             "0" & vbTab & "50" & vbTab & "5.000000", "10" & vbTab & "50" & vbTab & "5.000000", "10" & vbTab & "0" & vbTab & "0.000000"}))
     End Sub
@@ -402,7 +385,7 @@ Public Class ViewAndFileTests
         Shape(0, 0, 1500, 50)
         f._optUnits_1.PerformClick()
         SaveAs(temp)
-        Part(Of ToolStripMenuItem)("InVectorsToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "InVectorsToolStripMenuItem").PerformClick()
         Dim vectors = Lines()
         Assert.That(vectors(2), [Is].EqualTo("Time units are in mSec"))
         Assert.That(vectors(5), [Does].StartWith("1.500" & vbTab & "50" & vbTab))
@@ -417,7 +400,7 @@ Public Class ViewAndFileTests
         runPulser(False)
         Assert.That(f.currentPulse.fdbkPulse.fbkPulseVolts, [Is].Not.Null)
         SaveAs(temp)
-        Part(Of ToolStripMenuItem)("mnuExportScope").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "mnuExportScope").PerformClick()
         Dim rows = Lines()
         Assert.That(rows(0), [Is].EqualTo(" 2 uSec's per sample"))
         Assert.That(rows.Skip(1), [Is].EqualTo({".0000", "50.0000", "50.0000", "50.0000", "50.0000", ".0000"}))
@@ -430,16 +413,16 @@ Public Class ViewAndFileTests
     <Test>
     Public Sub EnergyAveragePowerAndDutyCycleShowInTheStatusBar()
         Shape(0, 0, 0, 50, 1000, 50, 1000, 0)
-        Assert.That(Part(Of ToolStripStatusLabel)("lblJoules").Text, [Is].EqualTo(".050 J "))
-        Assert.That(Part(Of ToolStripStatusLabel)("lblAvgPower").Text, [Is].EqualTo(".5 W"))
-        Dim duty = Part(Of ToolStripStatusLabel)("lblDutyCycle")
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblJoules").Text, [Is].EqualTo(".050 J "))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblAvgPower").Text, [Is].EqualTo(".5 W"))
+        Dim duty = MainWindow.Part(Of ToolStripStatusLabel)(f, "lblDutyCycle")
         Assert.That(duty.Text, [Is].EqualTo("1.00%"))
         Assert.That(duty.BackColor, [Is].EqualTo(SystemColors.Control))
         TypeInto(f.tbSetFrequency, "2000")
         Assert.That(duty.Text, [Is].EqualTo("200.00%"))
         Assert.That(duty.BackColor, [Is].EqualTo(Color.OrangeRed))
         Assert.That(duty.ForeColor, [Is].EqualTo(Color.Yellow))
-        Assert.That(Part(Of ToolStripStatusLabel)("lblAvgPower").Text, [Is].EqualTo("100 W"))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblAvgPower").Text, [Is].EqualTo("100 W"))
     End Sub
 
 #End Region
@@ -449,17 +432,17 @@ Public Class ViewAndFileTests
     <Test>
     Public Sub ColoursOfThisPulseAndTheDefaultsComeFromTheColourDialog()
         PickColour(5)
-        Part(Of ToolStripMenuItem)("SetBackgroundColorToolStripMenuItem1").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "SetBackgroundColorToolStripMenuItem1").PerformClick()
         Assert.That(f.currentPulse.backColor, [Is].EqualTo(picked))
         Assert.That(f.tabPulsePlots.SelectedTab.BackColor, [Is].EqualTo(picked))
         PickColour(20)
-        Part(Of ToolStripMenuItem)("mnuDefaultLineColor").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "mnuDefaultLineColor").PerformClick()
         Assert.That(MySettings.Default.defaultLineColor, [Is].EqualTo(picked))
     End Sub
 
     <Test>
     Public Sub TooltipsTurnOffFromThePreferencesMenu()
-        Part(Of ToolStripMenuItem)("ShowToolTipsToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "ShowToolTipsToolStripMenuItem").PerformClick()
         Assert.That(f.ToolTip1.Active, [Is].False)
         Assert.That(MySettings.Default.showToolTips, [Is].False)
     End Sub
@@ -467,12 +450,12 @@ Public Class ViewAndFileTests
     <Test>
     Public Sub MiscSetupItemsSetTheirSettings()
         f.tabUserMode.SelectTab(1)
-        Part(Of Button)("cmdMiscSetup").PerformClick()
-        Dim reload = Part(Of ToolStripMenuItem)("ReloadLastPulseUsedToolStripMenuItem")
+        MainWindow.Part(Of Button)(f, "cmdMiscSetup").PerformClick()
+        Dim reload = MainWindow.Part(Of ToolStripMenuItem)(f, "ReloadLastPulseUsedToolStripMenuItem")
         Assert.That(reload.Checked, [Is].False)
         reload.PerformClick()
-        Part(Of ToolStripMenuItem)("AllowScreenClickToSetPowerToolStripMenuItem").PerformClick()
-        Part(Of ContextMenuStrip)("MiscSetupContextMenuStrip").Close()
+        MainWindow.Part(Of ToolStripMenuItem)(f, "AllowScreenClickToSetPowerToolStripMenuItem").PerformClick()
+        MainWindow.Part(Of ContextMenuStrip)(f, "MiscSetupContextMenuStrip").Close()
         Assert.That(MySettings.Default.reloadLastFile, [Is].True)
         Assert.That(MySettings.Default.screenClickSetsPower, [Is].True)
     End Sub
