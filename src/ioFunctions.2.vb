@@ -55,7 +55,7 @@ Partial Module ioFunctions
     ''' Loads the samples built by createRawArray into the pulse output and sets the counters from
     ''' the pulse: the rate clock repeats it at its frequency, each rate pulse triggers the
     ''' one-shot, which gates the DAck for the pulse length, and the DAck clocks out a sample every
-    ''' resolution microseconds. runPulser starts the clocks. Feedback capture restarts when
+    ''' resolution microseconds; the clocks are left running. Feedback capture restarts when
     ''' feedback is shown.
     ''' </summary>
     Public Sub initPulser()
@@ -98,6 +98,10 @@ Partial Module ioFunctions
             End Try
             ' For example a resolution of 2 microseconds gives 500000 samples a second.
             setDAckFrequency(1000000.0# / .resolution)
+            ' The rate clock and one-shot run from here on; the burst counter's output lets their
+            ' pulses through (a burst starts nothing else).
+            dtOneShot.Start()
+            dtRateCk.Start()
             If .fdbkPulse.showFdbk Or frmMain.tabUserMode.SelectedIndex = frmMain.UserModes.PulseScope Then initPulseAD()
         End With
     End Sub

@@ -114,7 +114,7 @@ Public Class BoardTests
         Assert.That(dtBurstCounter.Clock.Frequency, [Is].EqualTo(gateHz).Within(0.000001))
         Assert.That(dtBurstCounter.CounterMode, [Is].EqualTo(OpenLayers.Base.CounterMode.OneShotRepeat))
         Assert.That(dtBurstCounter.GateType, [Is].EqualTo(OpenLayers.Base.GateType.None))
-        Assert.That(Running(dtBurstCounter) And Running(dtPulseOut))
+        Assert.That(Running(dtBurstCounter) And Running(dtPulseOut) And Running(dtRateCk) And Running(dtOneShot))
         Assert.That(f.cmdRunPulser.BackColor, [Is].EqualTo(SystemColors.Control))
     End Sub
 
