@@ -7,9 +7,11 @@ Public Class IOWindowTests
 
     Private f As frmMain
     Private ReadOnly defsFile As String = My.Application.Info.DirectoryPath & "\IOdefs.dat"
+    Private shipped As Byte()
 
     <SetUp>
     Public Sub OpenWindow()
+        shipped = File.ReadAllBytes(defsFile)
         File.Delete(defsFile)
         outputs = 0
         inputs = 0
@@ -21,7 +23,7 @@ Public Class IOWindowTests
         MyProject.Forms.frmOutputs = Nothing
         MyProject.Forms.frmInputs = Nothing
         MainWindow.Close()
-        File.Delete(defsFile)
+        File.WriteAllBytes(defsFile, shipped)
     End Sub
 
     ''' <summary>Raises a mouse press (down) or release on one of the window's buttons.</summary>

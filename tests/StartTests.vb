@@ -25,4 +25,15 @@ Public Class StartTests
         Assert.That(_frequency, [Is].EqualTo(25))
         Assert.That(MySettings.Default.pulseInFSV, [Is].EqualTo(2.5))
     End Sub
+
+    <Test>
+    Public Sub IOdefsBesideTheProgramGiveEveryIOButtonItsEntry()
+        Dim f = MainWindow.Open()
+        ' Without the file loadIOdefs shows a message box.
+        Assert.That(System.IO.File.Exists(My.Application.Info.DirectoryPath & "\IOdefs.dat"))
+        f.userIO = Nothing
+        MainWindow.Run(f, "loadIOdefs")
+        Assert.That(f.userIO.inButton.Count, [Is].EqualTo(MySettings.Default.numInputs))
+        Assert.That(f.userIO.outButton.Count, [Is].EqualTo(MySettings.Default.numOutputs))
+    End Sub
 End Class
