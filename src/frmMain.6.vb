@@ -316,9 +316,9 @@ Partial Friend Class frmMain
                 If i <> 0 Then
                     createPoint(x, 0, False)
                 End If
-                createPoint(x, BasePw, False)
+                createPoint(x, CInt(BasePw), False)
                 x = CInt(x + (.pw + (DeltaPw * i)))
-                createPoint(x, BasePw, False)
+                createPoint(x, CInt(BasePw), False)
                 createPoint(x, 0, False)
                 x = CInt(x + .offT)
                 ' Make sure the current power doesn't go negative

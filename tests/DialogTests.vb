@@ -137,14 +137,14 @@ Public Class DialogTests
                    d.pwBox.Text = "100"
                    d.endPwBox.Text = "300"
                    d.offTBox.Text = "50"
-                   d.startPwrBox.Text = "100"
-                   d.endPwrBox.Text = "300"
+                   d.startPwrBox.Text = "10"
+                   d.endPwrBox.Text = "25"
                    d.AddSpaceCheckBox.Checked = True
                    d.OK_Button.PerformClick()
                End Sub)
         f.cmdPulseBuilder.PerformClick()
-        Assert.That(Points(f), [Is].EqualTo("0:0 1000:0 1000:100 1100:100 1100:0 " &
-            "1150:0 1150:200 1350:200 1350:0 1400:0 1400:300 1700:300 1700:0 1750:0"))
+        Assert.That(Points(f), [Is].EqualTo("0:0 1000:0 1000:10 1100:10 1100:0 " &
+            "1150:0 1150:18 1350:18 1350:0 1400:0 1400:25 1700:25 1700:0 1750:0"), "the powers step evenly to the end power")
     End Sub
 
     <Test>
