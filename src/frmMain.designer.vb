@@ -1294,7 +1294,7 @@ Partial Class frmMain
         Me.mnuExit.Text = "E&xit"
         Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNew, Me.mnuOpen, Me.mnuSave, Me.mnuSaveAs, Me.mnuExportPulse, Me.mnuExportScope, Me.mnuSpacer1, Me.mnuIO, Me.mnuResetBox, Me.mnuSpacer2, Me.mnuExit})
         Me.mnuFile.Name = "mnuFile"
-        Me.mnuFile.Text = "&File"
+        Me.mnuFile.Text = "File"
         '
         'Edit menu
         '
@@ -1328,7 +1328,7 @@ Partial Class frmMain
         Me.RebuildToolStripMenuItem.Text = "Re&build (round to resolution)"
         Me.PulseToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.DeleteToolStripMenuItem, Me.DuplicatePulseMenuItem, Me.RenameToolStripMenuItem, Me.RebuildToolStripMenuItem})
         Me.PulseToolStripMenuItem.Name = "PulseToolStripMenuItem"
-        Me.PulseToolStripMenuItem.Text = "&Pulse"
+        Me.PulseToolStripMenuItem.Text = "Pulse"
         '
         'Preferences menu
         '
@@ -1359,7 +1359,7 @@ Partial Class frmMain
         Me.StartupOptionMenuItem.Text = "&Startup options..."
         Me.PreferencesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ColorsToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuLineGrid, Me.mnuDotGrid, Me.ToolStripSeparator2, Me.ShowToolTipsToolStripMenuItem, Me.ToolStripSeparator4, Me.StartupOptionMenuItem})
         Me.PreferencesToolStripMenuItem.Name = "PreferencesToolStripMenuItem"
-        Me.PreferencesToolStripMenuItem.Text = "P&references"
+        Me.PreferencesToolStripMenuItem.Text = "Preferences"
         '
         'Help menu
         '
@@ -1372,7 +1372,7 @@ Partial Class frmMain
         Me.mnuAbout.Text = "&About"
         Me.mnuHelpTop.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelp, Me.HotkeysToolStripMenuItem, Me.zzz, Me.mnuAbout})
         Me.mnuHelpTop.Name = "mnuHelpTop"
-        Me.mnuHelpTop.Text = "&Help"
+        Me.mnuHelpTop.Text = "Help"
         '
         'mnuPopUp (the old popup menu; no handlers, kept hidden)
         '

@@ -317,6 +317,14 @@ Public Class EditingTests
         Assert.That(Points(), [Is].EqualTo("0,0 150,60* 250,80* 300,0"))
     End Sub
 
+    <Test>
+    Public Sub TheHotkeyLettersOpenNoMenu()
+        Dim processDialogChar = GetType(Control).GetMethod("ProcessDialogChar", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each letter In "FHPR"
+            Assert.That(processDialogChar.Invoke(f.tabPulsePlots, {letter}), [Is].False, letter)
+        Next
+    End Sub
+
     ' J7 Edit menu
 
     <Test>
