@@ -61,6 +61,7 @@ Partial Friend Class frmMain
 					T = New pulsePoint
 					T.plotPosition = currentPulse.lastPt.plotPosition
 					currentPulse.addPoint(T)
+					updateDataPoint(False)
 					escapePressed = False
 					tbTimeSet.Focus()
 					' This loop keeps the UI responsive until focus leaves the time box or abort

@@ -19,6 +19,7 @@ Public Class EditingTests
         Next
         theClipboard.Clear()
         typing.ForEach(Sub(t) t.Dispose())
+        typeOverSelection = False
         MainWindow.Close()
     End Sub
 
@@ -57,6 +58,9 @@ Public Class EditingTests
 
     Private Const Escape As String = "Esc"
 
+    ''' <summary>Set, QueueTyping types over the box's selection as keys do, not into the whole box.</summary>
+    Private typeOverSelection As Boolean
+
     ''' <summary>
     ''' Types each text into the box the program waits on and presses Enter, or presses Escape.
     ''' Queued before the handler that waits.
@@ -72,7 +76,7 @@ Public Class EditingTests
                                If text = Escape Then
                                    MainWindow.Run(f, "pointData_KeyDown", f.tbHasFocus, New KeyEventArgs(Keys.Escape))
                                Else
-                                   f.tbHasFocus.Text = text
+                                   If typeOverSelection Then f.tbHasFocus.SelectedText = text Else f.tbHasFocus.Text = text
                                    MainWindow.Press(f, Keys.Enter)
                                End If
                            End Sub
@@ -165,9 +169,12 @@ Public Class EditingTests
 
     <Test>
     Public Sub AddPointTakesTypedTimeThenPower()
-        QueueTyping("150", "60")
+        Trapezoid()
+        Click(100, 40)
+        typeOverSelection = True
+        QueueTyping("600", "60")
         f.cmdNextPrev(2).PerformClick()
-        Assert.That(Points(), [Is].EqualTo("0,0 150,60*"))
+        Assert.That(Points(), [Is].EqualTo("0,0 100,40 200,40 300,0 600,60*"), "the typed time replaces the new point's")
     End Sub
 
     <Test>
