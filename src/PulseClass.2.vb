@@ -1038,6 +1038,7 @@ Option Explicit On
         ' Only locations go into a snapshot. Selection flags and other point state are not kept,
         ' and restored points are not the objects that were edited.
         Dim undoItem(pulse.Count) As Point
+        dirty = True
 
         For index = 0 To pulse.Count - 1
             undoItem(index) = pulse.Item(index).location

@@ -478,6 +478,7 @@ Partial Friend Class frmMain
             currentPulse.fixLastPoint()
             currentPulse.fixFirstPoint()
             currentPulse.draw()
+            createRawArray()
         End If
     End Sub
    

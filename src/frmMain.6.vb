@@ -124,6 +124,7 @@ Partial Friend Class frmMain
                 currentPulse.saveUndoList()
                 currentPulse.clear()
                 hscrlTimeLine.Value = 1
+                createRawArray()
             Case 4 'add a pulse
                 currentPulse.saveUndoList()
                 t_in = currentPulse.lastPt.location.X
@@ -163,6 +164,7 @@ Partial Friend Class frmMain
                 ' A zero-length space adds no point, which avoids two points at the same time.
                 If t > 0 Then createPoint(t_in + t, 0, True)
                 fit()
+                createRawArray()
         End Select
     End Sub
 

@@ -594,6 +594,7 @@ Partial Class frmMain
         forceGridChange()
         currentPulse.roundToResolution()
         currentPulse.draw()
+        createRawArray()
     End Sub
 
     Private Sub ShowToolTipsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowToolTipsToolStripMenuItem.Click

@@ -230,8 +230,12 @@ Public Class EditingTests
     <Test>
     Public Sub ClearAllLeavesOneSelectedPointAtZero()
         Trapezoid()
+        createRawArray()
+        dirty = False
         f.cmdDrawMode(3).PerformClick()
         Assert.That(Points(), [Is].EqualTo("0,0*"))
+        Assert.That(dirty, "an edit is unsaved")
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblJoules").Text, [Is].EqualTo(".000 J "))
         Item("mnuUndo").PerformClick()
         Assert.That(f.currentPulse.pulse.Count, [Is].EqualTo(4))
     End Sub
@@ -252,6 +256,7 @@ Public Class EditingTests
         QueueTyping("20", "10")
         MainWindow.Press(f, Keys.S)
         Assert.That(Points(), [Is].EqualTo("0,0 50,0 80,0 100,0*"))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblDutyCycle").Text, [Is].EqualTo("0.10%"))
     End Sub
 
     <Test>

@@ -165,6 +165,7 @@ Public Class ViewAndFileTests
         Click(MainWindow.Part(Of CheckBox)(f, "chkForceEnds"))
         Assert.That(MySettings.Default.forceEndsToZero, [Is].True)
         Assert.That(f.currentPulse.lastPt.power, [Is].EqualTo(0))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblJoules").Text, [Is].EqualTo(".005 J "))
     End Sub
 
     <Test>
