@@ -294,15 +294,12 @@ finishEdit:
         If autoTimeGridCheck.Checked Or _gridSizeTime < currentPulse.resolution Then forceGridChange()
     End Sub
     Public Sub forceGridChange()
-        Dim allegedCurrentControl As System.Windows.Forms.Control
         ' disp_uSecScale 0 shows the resolution as is. Any other value scales it by 0.001.
         Dim gridSizeLabel As Double = currentPulse.resolution * IIf(currentPulse.disp_uSecScale = 0, 1, 0.001)
         tbGridTime.Text = String.Format("{0:F3}", gridSizeLabel)
-        allegedCurrentControl = Me.ActiveControl
-        ' Focusing the box runs numericTb_Enter, which sets tbHasFocus. Moving focus back runs
-        ' numericTb_Leave, which parses the new text and applies the grid size.
-        tbGridTime.Focus()      'must set focus on textbox so the textbox leave handler will execute
-        allegedCurrentControl.Focus()  'reset focus to whatever control had it when entering this function
+        ' The new text is applied as numericTb_Leave applies a typed grid time, without moving focus.
+        _gridSizeTime = Max(1.0#, Val(tbGridTime.Text) / timeScale)
+        My.Settings.gridSizeTime = _gridSizeTime
     End Sub
 
     Private Sub tbNotes_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbNotes.Enter

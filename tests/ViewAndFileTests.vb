@@ -141,12 +141,14 @@ Public Class ViewAndFileTests
 
     <Test>
     Public Sub RebuildRoundsTheTimesToTheResolutionAndTheGridFollowsIt()
-        f.tabUserMode.SelectTab(1)
+        f.tabUserMode.SelectTab(frmMain.UserModes.DesignEdit)
         f.currentPulse.resolution = 4
         Shape(0, 0, 3, 50, 9, 50, 14, 0)
         MainWindow.Part(Of ToolStripMenuItem)(f, "RebuildToolStripMenuItem").PerformClick()
         Assert.That(f.currentPulse.pulse.ConvertAll(Function(p) p.time), [Is].EqualTo({0, 4, 8, 16}))
         Assert.That(_gridSizeTime, [Is].EqualTo(4))
+        Assert.That(MySettings.Default.gridSizeTime, [Is].EqualTo(4))
+        Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblDutyCycle").Text, [Is].EqualTo("0.02%"))
     End Sub
 
     <Test>
@@ -156,6 +158,11 @@ Public Class ViewAndFileTests
         f.currentPulse.resolution = 25
         Click(MainWindow.Part(Of CheckBox)(f, "autoTimeGridCheck"))
         Assert.That(_gridSizeTime, [Is].EqualTo(25))
+        TypeInto(f.tbMinTimeRes, "10")
+        Assert.That(f.tbGridTime.Text, [Is].EqualTo("0.010"))
+        Assert.That(_gridSizeTime, [Is].EqualTo(10))
+        Assert.That(MySettings.Default.gridSizeTime, [Is].EqualTo(10))
+        Assert.That(f.tbMinTimeRes.Focused Or f.tbGridTime.Focused, [Is].False)
     End Sub
 
     <Test>
