@@ -448,21 +448,21 @@ Partial Friend Class frmMain
         currentPulse.offsetSelection(0, deltaAmount)
     End Sub
 
-    Private Sub chkLineGrid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkLineGrid.CheckStateChanged
+    Private Sub chkLineGrid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkLineGrid.CheckedChanged
         If Not IsInitializing Then
             My.Settings.gridOn = chkLineGrid.CheckState
             currentPulse.draw()
         End If
     End Sub
 
-    Private Sub chkshowFdbk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkShowFdbk.CheckStateChanged
+    Private Sub chkshowFdbk_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkShowFdbk.CheckedChanged
         If Not IsInitializing Then
             My.Settings.showFdbk = chkShowFdbk.CheckState
             currentPulse.draw()
         End If
     End Sub
 
-    Public Sub chkSnapToGrid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSnapToGrid.CheckStateChanged
+    Public Sub chkSnapToGrid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSnapToGrid.CheckedChanged
         If Not IsInitializing Then
             My.Settings.gridSnap = chkSnapToGrid.CheckState
             currentPulse.draw()

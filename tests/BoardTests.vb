@@ -143,6 +143,8 @@ Public Class BoardTests
     Public Sub RunEnableLetsInputZeroRunAndStopThePulser()
         Dim bits As Integer
         Dim ranOnInput, stoppedOnInput As Boolean
+        MySettings.Default.showFdbk = True
+        f.chkShowFdbk.Checked = True
         Scanning(Sub() f.cmdRunEnable.PerformClick(),
                  Sub()
                      bits = dtDOUT.LastSingleValue

@@ -118,8 +118,11 @@ Public Class ViewAndFileTests
     Public Sub GridTurnsOffAndShowsDotsFromTheSetupTabMenusAndKeys()
         Click(f.chkLineGrid)
         Assert.That(MySettings.Default.gridOn, [Is].False)
+        Dim redrawn As Boolean
+        AddHandler f.currentPulse.plotArea.Invalidated, Sub() redrawn = True
         MainWindow.Press(f, Keys.G)
         Assert.That(f.chkLineGrid.Checked And MySettings.Default.gridOn, [Is].True)
+        Assert.That(redrawn, "the G key redraws the grid")
         MainWindow.Part(Of ToolStripMenuItem)(f, "mnuDotGrid").PerformClick()
         Assert.That(_gridDisplayType, [Is].EqualTo(1))
         Assert.That(MySettings.Default.gridDisplayType, [Is].EqualTo(1))
