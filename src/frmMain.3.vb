@@ -434,6 +434,7 @@ Partial Friend Class frmMain
             If ((changedBits And 1)) = 1 And (cmdRunEnable.BackColor = Color.Lime) Then
                 If (inputs And 1) = 1 Then
                     runPulser(True)
+                    currentRunningTab = tabPulsePlots.SelectedIndex
                     Sleep(10)
                 Else
                     runPulser(False)

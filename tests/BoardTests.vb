@@ -161,24 +161,36 @@ Public Class BoardTests
         Assert.That(bits And &H300, [Is].EqualTo(&H100))
         Assert.That(ranOnInput)
         Assert.That(stoppedOnInput)
+        Assert.That(MySettings.Default.showFdbk, [Is].False, "Run enable turns the feedback overlay off")
         Assert.That(dtDOUT.LastSingleValue And &H300, [Is].EqualTo(0))
         Assert.That(inScanInputs, [Is].False)
     End Sub
 
     <Test>
-    Public Sub ARemoteProgramNumberSelectsItsPulseWhenReleased()
+    Public Sub ARemoteProgramNumberSelectsItsPulseWhenReleasedAndInputZeroRunsIt()
         For Each name In {"Pulse 2", "Pulse 3"}
             f.tabPulsePlots.TabPages.Add(name, name)
             MainWindow.AddPulse(f, f.tabPulsePlots.TabPages(name))
         Next
+        f.createPoint(0, 30, False)
+        f.createPoint(200, 30, False)
+        f.createPoint(200, 0, False)
         f.restorePulse()
         _enableRemoteSel = True
         Scanning(Sub() f.cmdRunEnable.PerformClick(),
-                 Sub() dtDIN.InputValue = &HFFFF And Not &H30,
+                 Sub()
+                     f.tabUserMode.SelectTab(3)
+                     dtDIN.InputValue = &HFFFF And Not &H30
+                 End Sub,
                  Sub() dtDIN.InputValue = &HFFFF,
-                 Sub() f.cmdRunEnable.PerformClick())
+                 Sub() dtDIN.InputValue = &HFFFE,
+                 Sub()
+                     f.tabUserMode.SelectTab(0)
+                     f.cmdRunEnable.PerformClick()
+                 End Sub)
         Assert.That(f.tabPulsePlots.SelectedIndex, [Is].EqualTo(2))
         Assert.That(f.currentPulse, [Is].SameAs(f.pulseList(2)))
+        Assert.That(f.fdbkPkWattsLabel.Text, [Is].EqualTo("30 Wpk"), "the feedback of the pulse selected is drawn")
     End Sub
 
     <Test>
