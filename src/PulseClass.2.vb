@@ -929,9 +929,9 @@ Option Explicit On
             Dim remainder As Integer = item.time Mod resolution
             ' Ties round up: resolution 4 and time 6 give remainder 2, so time becomes 8.
             If remainder >= resolution / 2 Then
-                item.time += resolution - remainder
+                item.location.X += resolution - remainder
             Else
-                item.time -= remainder
+                item.location.X -= remainder
             End If
         Next
 

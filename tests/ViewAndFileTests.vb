@@ -146,9 +146,9 @@ Public Class ViewAndFileTests
     Public Sub RebuildRoundsTheTimesToTheResolutionAndTheGridFollowsIt()
         f.tabUserMode.SelectTab(frmMain.UserModes.DesignEdit)
         f.currentPulse.resolution = 4
-        Shape(0, 0, 3, 50, 9, 50, 14, 0)
+        Shape(0, 0, 3, 50, 6, 50, 6, 0, 14, 0)
         MainWindow.Part(Of ToolStripMenuItem)(f, "RebuildToolStripMenuItem").PerformClick()
-        Assert.That(f.currentPulse.pulse.ConvertAll(Function(p) p.time), [Is].EqualTo({0, 4, 8, 16}))
+        Assert.That(f.currentPulse.pulse.ConvertAll(Function(p) p.time), [Is].EqualTo({0, 4, 8, 8, 16}))
         Assert.That(_gridSizeTime, [Is].EqualTo(4))
         Assert.That(MySettings.Default.gridSizeTime, [Is].EqualTo(4))
         Assert.That(MainWindow.Part(Of ToolStripStatusLabel)(f, "lblDutyCycle").Text, [Is].EqualTo("0.02%"))
