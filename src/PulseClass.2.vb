@@ -804,12 +804,12 @@ Option Explicit On
 
         difference = Me.afterPt(thePt)
         If difference Is Nothing Then
-            higher.location.X = CInt((32000 * resolution))
+            higher.location.X = CInt((128000 * resolution))
         Else
             higher = difference
         End If
 
-        ' Keeps the time between the neighbouring points. Without a next point the cap is 32000 *
+        ' Keeps the time between the neighbouring points. Without a next point the cap is 128000 *
         ' resolution.
         where = Math.Min(Math.Max(theTime, lower.location.X), higher.location.X)
 

@@ -314,6 +314,9 @@ Public Class EditingTests
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 260,65* 300,0"))
         TypeInto(f.tbTimeSet, "400")
         Assert.That(Points(), [Is].EqualTo("0,0 100,40 300,65* 300,0"), "no later than the next point")
+        Click(300, 0)
+        TypeInto(f.tbTimeSet, "100000")
+        Assert.That(Points(), [Is].EqualTo("0,0 100,40 300,65 100000,0*"), "the last point, within the longest pulse")
     End Sub
 
     <Test>
