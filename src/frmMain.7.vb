@@ -97,11 +97,11 @@ Partial Friend Class frmMain
                 ElseIf tbHasFocus.Equals(tbDataPoint) Then
                     hwResponse = currentDataPoint + Val(label)
                 ElseIf tbHasFocus.Equals(tbSetFrequency) Then
-                    currentPulse.frequency += Double.Parse(label)
+                    currentPulse.frequency += Val(label)
                     tbSetFrequency.Text = currentPulse.getFrequencyString
                     GoTo finishEdit
                 ElseIf tbHasFocus.Equals(tbSetBurstCount) Then
-                    currentPulse.burstCount += Double.Parse(label)
+                    currentPulse.burstCount += Val(label)
                     tbSetBurstCount.Text = Str(currentPulse.burstCount)
                     GoTo finishEdit
                 ElseIf tbHasFocus.Equals(tbWattageSet) Then
@@ -115,11 +115,11 @@ Partial Friend Class frmMain
                 ElseIf tbHasFocus.Equals(tbDataPoint) Then
                     hwResponse = currentDataPoint + Val(label)
                 ElseIf tbHasFocus.Equals(tbSetFrequency) Then
-                    currentPulse.frequency += Double.Parse(label)
+                    currentPulse.frequency += Val(label)
                     tbSetFrequency.Text = currentPulse.getFrequencyString
                     GoTo finishEdit
                 ElseIf tbHasFocus.Equals(tbSetBurstCount) Then
-                    currentPulse.burstCount += Double.Parse(label)
+                    currentPulse.burstCount += Val(label)
                     tbSetBurstCount.Text = Str(currentPulse.burstCount)
                     GoTo finishEdit
                 End If
@@ -165,7 +165,11 @@ Partial Friend Class frmMain
                     End Try
                     GoTo finishEdit
                 ElseIf tbHasFocus.Equals(tbSetBurstCount) Then
-                    currentPulse.burstCount = Double.Parse(label)
+                    Try
+                        currentPulse.burstCount = Double.Parse(label)
+                    Catch ex As Exception
+                        Beep()
+                    End Try
                     tbSetBurstCount.Text = Str(currentPulse.burstCount)
                     My.Settings.burstCount = currentPulse.burstCount
                     GoTo finishEdit
@@ -257,7 +261,7 @@ finishEdit:
                 tbGridPower.Text = Str(_gridSizePower)
 
             ElseIf tbHasFocus.Equals(tbLaserWattage) Then
-                _laserPower = Max(1.0#, Double.Parse(tbLaserWattage.Text))
+                _laserPower = Max(1.0#, Val(tbLaserWattage.Text))
                 My.Settings.laserPower = _laserPower
                 tbLaserWattage.Text = Str(_laserPower)
                 ' yScale is watts per pixel, with a 10 pixel margin. The raw array is rebuilt
@@ -268,13 +272,13 @@ finishEdit:
                 updateFdbkScale()
 
             ElseIf tbHasFocus.Equals(tbMinTimeRes) Then
-                currentPulse.resolution = Double.Parse(tbMinTimeRes.Text)
+                currentPulse.resolution = Val(tbMinTimeRes.Text)
                 currentPulse.resolution = Max(2, currentPulse.resolution) 'no point in plotting single data points
                 tbMinTimeRes.Text = Str(currentPulse.resolution)
                 createRawArray()
                 updateMaxPw()
             ElseIf tbHasFocus.Equals(tbWattsPerVolt) Then
-                My.Settings.fdbkWattsPerVolt = Max(1.0#, Double.Parse(tbWattsPerVolt.Text))
+                My.Settings.fdbkWattsPerVolt = Max(1.0#, Val(tbWattsPerVolt.Text))
                 _fdbkWattsPerVolt = My.Settings.fdbkWattsPerVolt
                 tbWattsPerVolt.Text = Str(My.Settings.fdbkWattsPerVolt)
                 updateFdbkScale()

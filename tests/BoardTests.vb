@@ -119,6 +119,22 @@ Public Class BoardTests
     End Sub
 
     <Test>
+    Public Sub BurstCountAndRateKeepTheirValuesWhenASignOrAPointIsTypedAlone()
+        f.cmdRunMode(1).PerformClick()
+        Dim count = f.currentPulse.burstCount, rate = f.currentPulse.frequency
+        For Each typed In {"+", "-", ".", "+."}
+            For Each box In {f.tbSetBurstCount, f.tbSetFrequency}
+                MainWindow.Run(f, "pointData_Enter", box, EventArgs.Empty)
+                box.Text = typed
+                MainWindow.Run(f, "pointData_Leave", box, EventArgs.Empty)
+            Next
+        Next
+        Assert.That(f.currentPulse.burstCount, [Is].EqualTo(count))
+        Assert.That(f.tbSetBurstCount.Text, [Is].EqualTo(Str(count)))
+        Assert.That(f.currentPulse.frequency, [Is].EqualTo(rate))
+    End Sub
+
+    <Test>
     Public Sub ExternalControlRunsTriggeredBurstsUntilClickedOff()
         Dim bits As Integer
         Dim gate As OpenLayers.Base.GateType

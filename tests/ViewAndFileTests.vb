@@ -225,6 +225,13 @@ Public Class ViewAndFileTests
         Assert.That(f.lblMaxPulseWidth.Text, [Is].EqualTo("512.000 mS"))
         Assert.That(MySettings.Default.fdbkWattsPerVolt, [Is].EqualTo(50))
         Assert.That(fbkScale, [Is].EqualTo(100))
+        ' Emptied boxes, or a point alone, take each box's floor.
+        TypeInto(f.tbLaserWattage, "")
+        TypeInto(f.tbMinTimeRes, ".")
+        TypeInto(f.tbWattsPerVolt, "")
+        Assert.That(MySettings.Default.laserPower, [Is].EqualTo(1))
+        Assert.That(f.currentPulse.resolution, [Is].EqualTo(2))
+        Assert.That(MySettings.Default.fdbkWattsPerVolt, [Is].EqualTo(1))
     End Sub
 
     <Test>
