@@ -175,13 +175,13 @@ Partial Friend Class frmMain
                 ' through Save As.
                 If String.Compare(My.Settings.lastFileName, Application.StartupPath & "\default.pul", True) = 0 Then
                     If Not saveAs() Then
-                        Return 0
+                        Return MsgBoxResult.Cancel
                     End If
                 ElseIf My.Settings.lastFileName <> "" Then
                     Serialize(My.Settings.lastFileName)
                 Else
                     If Not saveAs() Then
-                        Return MsgBoxResult.No
+                        Return MsgBoxResult.Cancel
                     End If
                 End If
             Case MsgBoxResult.No

@@ -347,12 +347,12 @@ Partial Friend Class frmMain
                 If My.Settings.lastFileName <> "" Then
                     Serialize(My.Settings.lastFileName)
                 Else
-                    saveAs()
+                    ' Cancelling the Save As dialog cancels New, so the pages are kept.
+                    If Not saveAs() Then Exit Sub
                 End If
             End If
         End If
 
-        ' The result of saveAs is not checked, so cancelling its dialog still clears the pages.
         clearAllPulsePages()
 
         Me.NewToolStripMenuItem_Click(Me, New System.EventArgs())
@@ -371,7 +371,7 @@ Partial Friend Class frmMain
                 If My.Settings.lastFileName <> "" Then
                     Serialize(My.Settings.lastFileName)
                 Else
-                    saveAs()
+                    If Not saveAs() Then Exit Sub
                 End If
             End If
         End If

@@ -474,43 +474,52 @@ Partial Class frmMain
             Exit Sub
         End Try
         loadingFile = True
-        fileversion = FormatBinary.Deserialize(theStream)
-        num_pp = FormatBinary.Deserialize(theStream)
-        clearAllPulsePages()
-        Dim testpulse As New PulseClass(Me)
-        xScale = 1
+        ' Only the types a pulse file holds are read back.
+        FormatBinary.Binder = New PulseFileBinder
+        Try
+            fileversion = FormatBinary.Deserialize(theStream)
+            num_pp = FormatBinary.Deserialize(theStream)
+            clearAllPulsePages()
+            Dim testpulse As New PulseClass(Me)
+            xScale = 1
 
-        For i = 0 To num_pp - 1
-            testpulse = FormatBinary.Deserialize(theStream)
-            Me.BackColor = Control.DefaultBackColor
-            '--------------------------------------------
-            'add a new page to the tabControl
-            NewToolStripMenuItem_Click(Me, New System.EventArgs)
+            For i = 0 To num_pp - 1
+                testpulse = FormatBinary.Deserialize(theStream)
+                Me.BackColor = Control.DefaultBackColor
+                '--------------------------------------------
+                'add a new page to the tabControl
+                NewToolStripMenuItem_Click(Me, New System.EventArgs)
 
-            'set its associated pulse object instance's properties
-            currentPulse.resolution = testpulse.resolution
-            currentPulse.burstCount = testpulse.burstCount
-            tbSetBurstCount.Text = Str(testpulse.burstCount)
-            currentPulse.frequency = testpulse.frequency
-            tbSetFrequency.Text = Str(testpulse.frequency)
-            currentPulse.gridColor = testpulse.gridColor
-            currentPulse.backColor = testpulse.backColor
-            currentPulse.lineColorPen = testpulse.lineColorPen
-            currentPulse.fdbkPulse.fdbkColorPen = testpulse.fdbkPulse.fdbkColorPen
-            currentPulse.notes = testpulse.notes
-            currentPulse.pulse = testpulse.pulse
-            currentPulse.title = testpulse.title
-            currentPulse.runMode = testpulse.runMode
-            currentPulse.cwWatts = testpulse.cwWatts
-            currentPulse.amplitude = testpulse.amplitude
-            currentPulse.funcGenShape = testpulse.funcGenShape
-            currentPulse.disp_uSecScale = testpulse.disp_uSecScale
-            optUnits(currentPulse.disp_uSecScale).Checked = True
-            tabPulsePlots.SelectedTab.Text = testpulse.title
-            currentPulse.parent = tabPulsePlots.SelectedTab
-            fit()
-            createRawArray()
-        Next
+                'set its associated pulse object instance's properties
+                currentPulse.resolution = testpulse.resolution
+                currentPulse.burstCount = testpulse.burstCount
+                tbSetBurstCount.Text = Str(testpulse.burstCount)
+                currentPulse.frequency = testpulse.frequency
+                tbSetFrequency.Text = Str(testpulse.frequency)
+                currentPulse.gridColor = testpulse.gridColor
+                currentPulse.backColor = testpulse.backColor
+                currentPulse.lineColorPen = testpulse.lineColorPen
+                currentPulse.fdbkPulse.fdbkColorPen = testpulse.fdbkPulse.fdbkColorPen
+                currentPulse.notes = testpulse.notes
+                currentPulse.pulse = testpulse.pulse
+                currentPulse.title = testpulse.title
+                currentPulse.runMode = testpulse.runMode
+                currentPulse.cwWatts = testpulse.cwWatts
+                currentPulse.amplitude = testpulse.amplitude
+                currentPulse.funcGenShape = testpulse.funcGenShape
+                currentPulse.disp_uSecScale = testpulse.disp_uSecScale
+                optUnits(currentPulse.disp_uSecScale).Checked = True
+                tabPulsePlots.SelectedTab.Text = testpulse.title
+                currentPulse.parent = tabPulsePlots.SelectedTab
+                fit()
+                createRawArray()
+            Next
+        Catch ex As Exception
+            MsgBox("Failed to read file: " & fileName)
+            theStream.Close()
+            loadingFile = False
+            Exit Sub
+        End Try
 
         theStream.Close()
         openFilenameLabel.Text = Path.GetFileName(fileName)
@@ -650,5 +659,22 @@ Partial Class frmMain
             End If
         End If
     End Sub
+
+    ''' <summary>Lets a pulse file bring back only the types that Serialize writes into it.</summary>
+    Private Class PulseFileBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Private Shared ReadOnly pulseFileTypes() As Type = {GetType(Integer), GetType(PulseClass), GetType(inputPulseClass), _
+            GetType(pulsePoint), GetType(List(Of pulsePoint)), GetType(Stack), GetType(Point), GetType(Point()), GetType(Color), _
+            GetType(frmMain.runModes)}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim theType As Type = Type.GetType(typeName & ", " & assemblyName)
+            If Array.IndexOf(pulseFileTypes, theType) < 0 Then
+                Throw New System.Runtime.Serialization.SerializationException("Not a pulse file type: " & typeName)
+            End If
+            Return theType
+        End Function
+    End Class
 
 End Class

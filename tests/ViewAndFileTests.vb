@@ -48,14 +48,16 @@ Public Class ViewAndFileTests
         GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Answers the next modal dialog once it is up; a dialog the answer leaves open is cancelled.</summary>
-    Private Sub Answer(ByVal reply As Action(Of Form))
+    ''' <summary>
+    ''' Answers the next modal dialog once it is up, other than skip; a dialog the answer leaves open is cancelled.
+    ''' </summary>
+    Private Sub Answer(ByVal reply As Action(Of Form), Optional ByVal skip As Form = Nothing)
         Dim t As New Timer With {.Interval = 50}
         answers.Add(t)
         AddHandler t.Tick,
             Sub()
                 For Each d As Form In Application.OpenForms
-                    If d.Modal Then
+                    If d.Modal AndAlso d IsNot skip Then
                         t.Stop()
                         reply(d)
                         If d.DialogResult = DialogResult.None Then d.DialogResult = DialogResult.Cancel
@@ -368,6 +370,48 @@ Public Class ViewAndFileTests
             Assert.That(pulse.resolution, [Is].EqualTo(2))
             Assert.That(pulse.pulse.Count, [Is].EqualTo(1))
         End Using
+    End Sub
+
+    <Serializable>
+    Private Class NotAPulse
+        Implements System.Runtime.Serialization.IDeserializationCallback
+        Public Shared rebuilt As Boolean
+        Public Sub OnDeserialization(ByVal sender As Object) Implements System.Runtime.Serialization.IDeserializationCallback.OnDeserialization
+            rebuilt = True
+        End Sub
+    End Class
+
+    <Test>
+    Public Sub OpeningAFileThatIsNotAPulseFileSaysSoAndKeepsThePulses()
+        Dim pulses = f.pulseList.ToArray()
+        Dim messages As Integer
+        System.IO.File.WriteAllText(temp, "not a pulse file")
+        Answer(Sub(box) messages += 1)
+        MainWindow.Run(f, "Deserialize", temp)
+        ' A file holding an object of another kind: the object is not rebuilt.
+        Using file = System.IO.File.Create(temp)
+            Call New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(file, New NotAPulse)
+        End Using
+        NotAPulse.rebuilt = False
+        Answer(Sub(box) messages += 1)
+        MainWindow.Run(f, "Deserialize", temp)
+        Assert.That(NotAPulse.rebuilt, [Is].False)
+        Assert.That(messages, [Is].EqualTo(2))
+        Assert.That(f.pulseList, [Is].EqualTo(pulses))
+        Assert.That(f.loadingFile, [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub CancellingSaveAsFromTheExitPromptKeepsTheWindowOpen()
+        For Each lastFile In {"", Application.StartupPath & "\default.pul"}
+            MySettings.Default.lastFileName = lastFile
+            dirty = True
+            Answer(Sub(box)
+                       Answer(Sub(save) save.DialogResult = DialogResult.Cancel, box)
+                       box.DialogResult = DialogResult.Yes
+                   End Sub)
+            Assert.That(f.queryExitApp(), [Is].EqualTo(CInt(MsgBoxResult.Cancel)), lastFile)
+        Next
     End Sub
 
     <Test>
