@@ -145,8 +145,8 @@ Friend Module FuncGen
         '   closely enough, it is used as it is.
 
         numSamplesPerPeriod = (samplesPerChannel * Freq) / SampFreq
-        ' CInt(x + 0.5) is used to round to the nearest whole number of cycles.
-        error1 = Math.Abs(numSamplesPerPeriod - CInt(numSamplesPerPeriod + 0.5))
+        ' CInt rounds to the nearest whole number of cycles.
+        error1 = Math.Abs(numSamplesPerPeriod - CInt(numSamplesPerPeriod))
 
         If error1 < 0.01 Then
             SetWaveFreq = Freq
@@ -162,7 +162,7 @@ Friend Module FuncGen
         ' Scans lengths from half the starting length up to one less than it; strict less-than
         ' keeps the shortest length on a tie.
         Do While n < startLength
-            m = CInt(n * nfactor + 0.5)
+            m = CInt(n * nfactor)
             error1 = Math.Abs((n * nfactor) - m)
 
             If (error1 < minError) Then
@@ -173,7 +173,7 @@ Friend Module FuncGen
         Loop
 
         'determine the accurate output frequency for this samplesPerChannel
-        m = CInt(samplesPerChannel * nfactor + 0.5)
+        m = CInt(samplesPerChannel * nfactor)
         ' Example: 5 Hz with a 2000 Hz clock gives 2.5 cycles in 1000 samples, so the search
         ' settles on 800 samples, 2 cycles and exactly 5 Hz.
         SetWaveFreq = (SampFreq * m) / samplesPerChannel
@@ -195,7 +195,8 @@ Friend Module FuncGen
         Dim relFreq As Double
         Dim Volts As Double = 0
 
-        reqfreq = Single.Parse(frmMain.tbSetFrequency.Text)
+        ' The frequency SetWaveFreq fitted to the buffer, not the box's two-decimal copy of it.
+        reqfreq = frmMain.currentPulse.frequency
         ' relFreq is cycles per sample.
         relFreq = reqfreq / dtPulseOut.Clock.Frequency
         currentPhase = 0.0

@@ -265,6 +265,17 @@ Public Class BoardTests
     End Sub
 
     <Test>
+    Public Sub FunctionGeneratorKeepsARateThatFillsTheBufferWithWholeCycles()
+        recycleMode = False
+        f._cmdRunMode_2.PerformClick()
+        f.tbSetFrequency.Text = "10"
+        f.cmdRunPulser.PerformClick()
+        ' Half a second at 4000 Hz holds 5 whole cycles, so the buffer keeps its 2000 samples.
+        Assert.That(dtPulseOut.BufferQueue(0).GetDataAsVolts().Length, [Is].EqualTo(2000))
+        Assert.That(f.tbSetFrequency.Text, [Is].EqualTo("10.00"))
+    End Sub
+
+    <Test>
     Public Sub XtcModeFollowsInputOneBetweenRunEnableAndExternalControl()
         Dim external, enabled As Boolean
         Dim timer = MainWindow.Part(Of Timer)(f, "XTCtimer")
