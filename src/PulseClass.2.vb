@@ -562,9 +562,8 @@ Option Explicit On
         ' Also keeps the Mod below from dividing by zero.
         If gridSnap = 0 Then Exit Sub
 
-        ' offsetSelection moves the whole selection, not just aPoint. It pushes an undo snapshot
-        ' on each call unless frmMain.inStretch is set, and the limits it clamps against were
-        ' computed once, before this loop.
+        ' Each point moves by its own offset, clamped by the selection's limits computed before
+        ' this loop.
         For Each aPoint As pulsePoint In ptList
             ' Rounds to the nearest multiple. With gridSnap 10, time 37 gives +3 (to 40) and 32
             ' gives -2 (to 30). An exact half rounds up for time but down for power, which tests >
@@ -584,7 +583,8 @@ Option Explicit On
             If offset.X = 0 And offset.Y = 0 Then
                 'do nothing
             Else
-                offsetSelection(offset.X, offset.Y)
+                aPoint.location.X += offset.X
+                aPoint.power += offset.Y
 
             End If
         Next

@@ -129,6 +129,10 @@ Public Class EditingTests
         Drag(100, 40, 133, 53)
         Assert.That(Points(), [Is].EqualTo("0,0 100,50* 200,40 300,0"))
         Assert.That(f.currentPulse.undoStack.Count, [Is].EqualTo(1))
+        ' Each end of a segment snaps to its own grid point.
+        f.currentPulse.pulse(2).location = New Point(170, 48)
+        Drag(135, 49, 135, 49)
+        Assert.That(Points(), [Is].EqualTo("0,0 100,50* 200,50* 300,0"))
     End Sub
 
     <Test>
