@@ -110,10 +110,10 @@ Partial Module ioFunctions
                 ' The spacing is never finer than the pulse resolution, so at least one point per
                 ' sample.
                 If minSpacing < frmMain.currentPulse.resolution Then minSpacing = frmMain.currentPulse.resolution
-                ReDim frmMain.currentPulse.fdbkPulse.fbkPulseVolts(numScopePoints)
                 ' For example a spacing of 1000 over resolution 2 gives 500 points. CType rounds
                 ' to the nearest integer.
                 numScopePoints = CType(minSpacing / frmMain.currentPulse.resolution, Integer)
+                ReDim frmMain.currentPulse.fdbkPulse.fbkPulseVolts(numScopePoints)
                 dtPulseIn.Clock.Frequency = My.Settings.PulseScopeFreqSet
             Else
                 dtPulseIn.Clock.Source = ClockSource.Internal
