@@ -346,6 +346,8 @@ Option Explicit On
     End Function
     '*
     Public Function afterPt(ByVal pt As pulsePoint) As pulsePoint
+        ' A point not in the list has no next point (IndexOf gives -1).
+        If Not pulse.Contains(pt) Then Return Nothing
         Try
             Return pulse.Item(pulse.IndexOf(pt) + 1)
         Catch
@@ -591,15 +593,15 @@ Option Explicit On
     End Sub
     '*
     Public Sub drawGrid(ByVal gr As Graphics)
-        Dim tempPen As New System.Drawing.Pen(frmMain.currentPulse.gridColor, 1)
         Dim dotWidth As Integer, tempNdx As pulsePoint
-        tempPen.DashStyle = Drawing2D.DashStyle.Dot
-        Dim tempBrush As New SolidBrush(frmMain.currentPulse.gridColor)
         Dim pixelsPerGridX As Double, pixelsPerGridY As Double
         Dim tempTime As Double
 
         ' Zero sizes would divide by zero or keep the stepping loops below from ever ending.
         If (ioFunctions._laserPower = 0) Or (ioFunctions._gridSizePower = 0) Or (_gridSizeTime = 0) Or (ioFunctions._gridSizePower = 0) Then Exit Sub
+        Dim tempPen As New System.Drawing.Pen(frmMain.currentPulse.gridColor, 1)
+        tempPen.DashStyle = Drawing2D.DashStyle.Dot
+        Dim tempBrush As New SolidBrush(frmMain.currentPulse.gridColor)
         ' Example: a 410-pixel plot (400 usable), laserPower 1000 and power grid 100 give 400 / 10
         ' = 40 pixels per grid row.
         pixelsPerGridY = (plotArea.Bounds.Height - 10) / (ioFunctions._laserPower / ioFunctions._gridSizePower)
@@ -638,6 +640,8 @@ Option Explicit On
                 Loop
             End If
         End If
+        tempPen.Dispose()
+        tempBrush.Dispose()
     End Sub
 
     Public Sub draw()
@@ -782,6 +786,8 @@ Option Explicit On
             frmMain.updateDataPoint(True)
             Cursor.Current = Cursors.Default
         End If
+        alterPen.Dispose() : myBrush.Dispose() : alterPenAll.Dispose()
+        If tempFont IsNot Nothing Then tempFont.Dispose() : myBrush2.Dispose()
 
     End Sub
     '*
@@ -982,9 +988,9 @@ Option Explicit On
     '*
     Public Sub fixLastPoint()
         Try
-            ' Two identical end points collapse into one by removing the one before last. With
-            ' fewer than two points the lookup throws and is ignored.
-            If lastPt.location.Equals(pulse.Item(pulse.Count - 2).location) Then
+            ' Two identical end points collapse into one by removing the one before last. The first
+            ' point is never removed, so a pulse of two points or fewer is left as it is.
+            If pulse.Count > 2 AndAlso lastPt.location.Equals(pulse.Item(pulse.Count - 2).location) Then
                 deletePoint(pulse.Count - 2)
                 currentDataPoint -= 1
             End If

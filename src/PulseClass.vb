@@ -34,8 +34,8 @@ Public Class rangeDef
     Public R As pulsePoint
     Public Sub create(ByVal pulseRef As PulseClass, ByVal lPulseNum As Integer, ByVal rPulseNum As Integer)
         If rPulseNum >= 0 And lPulseNum >= 0 Then
-            L = pulseRef.pulse(rPulseNum)
-            R = pulseRef.pulse(lPulseNum)
+            L = pulseRef.pulse(lPulseNum)
+            R = pulseRef.pulse(rPulseNum)
         End If
 
     End Sub
@@ -209,13 +209,13 @@ End Class
         Dim thisPoint As Point
         Dim thisPen As System.Drawing.Pen
         Dim fdbkFloat As Double
-        thisPen = New System.Drawing.Pen(_fdbkColorPen, 1)
 
         ' The grid is drawn before the null check, so it still shows when there is no feedback
         ' data.
         If (frmMain.IsInitializing) Or ((Not (currentRunningTab = frmMain.tabPulsePlots.SelectedIndex))) Then Exit Sub
         If frmMain.tabUserMode.SelectedIndex = 3 Then drawGrid(gr)
         If (fbkPulseVolts Is Nothing) Or (gr Is Nothing) Then Exit Sub
+        thisPen = New System.Drawing.Pen(_fdbkColorPen, 1)
         Dim EnergyperUnitVoltage As Double
         ' Peak and energy restart on every draw, and energy sums watts times resolution. Example:
         ' samples of 1 V and 2 V at 100 W/V with resolution 10 give peak 200 and energy 3000.
@@ -243,14 +243,13 @@ End Class
         Catch ex As Exception
 
         End Try
+        thisPen.Dispose()
 
     End Sub
 
     Public Sub drawGrid(ByVal gr As Graphics)
         Dim j As Integer
-        Dim myPen As New System.Drawing.Pen(frmMain.currentPulse.gridColor, 1)
         Dim x As pulsePoint
-        myPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         Dim voltsPerDiv As Single, sizePerDiv As Single, t As Double
         ' These guards prevent division by zero in the spacing below.
         If (_laserPower = 0) Or (_gridSizePower = 0) Or (_gridSizeTime = 0) Or (_gridSizePower = 0) Then Exit Sub
@@ -262,6 +261,8 @@ End Class
         If (voltsPerDiv < 5) Or (sizePerDiv < 5) Then
             Exit Sub
         End If
+        Dim myPen As New System.Drawing.Pen(frmMain.currentPulse.gridColor, 1)
+        myPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
         j = 1
         If (frmMain.chkLineGrid.CheckState = CheckState.Checked) Then
             x = New pulsePoint
@@ -295,5 +296,6 @@ End Class
 
             End If
         End If
+        myPen.Dispose()
     End Sub
 End Class
