@@ -48,14 +48,14 @@ Module Globals_Renamed
     Public Function saveFile(ByRef Path As String, Optional ByRef strFilter As String = "") As String
         Dim f As System.Windows.Forms.SaveFileDialog
 
-        ' This dialog is shared by the form, so settings from an earlier call such as DefaultExt
-        ' carry over.
+        ' This dialog is shared by the form, so each branch sets DefaultExt.
         f = frmMain.SaveFileDialog1
         If strFilter = "" Then
             f.DefaultExt = "pul"
             f.Filter = "Pulse files | *.pul"
             f.Title = "Save pulse file as..."
         Else
+            f.DefaultExt = ""
             f.Filter = strFilter
             f.Title = "Save file as..."
         End If

@@ -520,7 +520,7 @@
         Me._cmdLaserOutputState_1.Size = New System.Drawing.Size(107, 25)
         Me._cmdLaserOutputState_1.TabIndex = 8
         Me._cmdLaserOutputState_1.TabStop = False
-        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_1, "Left click to activate +vbcr + Right click to edit")
+        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_1, "Left click to activate" & vbCrLf & "Right click to edit")
         Me._cmdLaserOutputState_1.UseVisualStyleBackColor = True
         '
         '_cmdLaserOutputState_2
@@ -536,7 +536,7 @@
         Me._cmdLaserOutputState_2.Size = New System.Drawing.Size(107, 25)
         Me._cmdLaserOutputState_2.TabIndex = 7
         Me._cmdLaserOutputState_2.TabStop = False
-        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_2, "Left click to activate +vbcr + Right click to edit")
+        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_2, "Left click to activate" & vbCrLf & "Right click to edit")
         Me._cmdLaserOutputState_2.UseVisualStyleBackColor = True
         '
         '_cmdLaserOutputState_3
@@ -552,7 +552,7 @@
         Me._cmdLaserOutputState_3.Size = New System.Drawing.Size(107, 25)
         Me._cmdLaserOutputState_3.TabIndex = 6
         Me._cmdLaserOutputState_3.TabStop = False
-        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_3, "Left click to activate +vbcr + Right click to edit")
+        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_3, "Left click to activate" & vbCrLf & "Right click to edit")
         Me._cmdLaserOutputState_3.UseVisualStyleBackColor = True
         '
         '_cmdLaserOutputState_5
@@ -617,7 +617,7 @@
         Me._cmdLaserOutputState_0.Size = New System.Drawing.Size(107, 25)
         Me._cmdLaserOutputState_0.TabIndex = 2
         Me._cmdLaserOutputState_0.TabStop = False
-        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_0, "Left click to activate +vbcr + Right click to edit")
+        Me.ToolTip1.SetToolTip(Me._cmdLaserOutputState_0, "Left click to activate" & vbCrLf & "Right click to edit")
         Me._cmdLaserOutputState_0.UseVisualStyleBackColor = True
         '
         '_cmdLaserOutputState_4

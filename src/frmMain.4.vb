@@ -87,11 +87,11 @@ Partial Friend Class frmMain
                     ElseIf arrows And 4 Then
                         delta = CInt(IIf(chkSnapToGrid.CheckState = 1, _gridSizePower, yScale))
                         ' Up subtracts from Y here, while offsetSelection below takes +delta for
-                        ' up.
-                        mousePos.Y -= delta * yScale
+                        ' up. delta is in watts and yScale in watts per pixel.
+                        mousePos.Y -= delta / yScale
                     ElseIf arrows And 8 Then
                         delta = CInt(IIf(chkSnapToGrid.CheckState = 1, _gridSizePower, yScale))
-                        mousePos.Y += delta * yScale
+                        mousePos.Y += delta / yScale
                     End If
                 Else
                     Select Case KeyCode0
@@ -292,7 +292,7 @@ Partial Friend Class frmMain
         Dim tArrows As Short
         'detect cursor movement arrows
 
-        If GetKeyState(Keys.Alt) And &H80S Then
+        If GetKeyState(Keys.Menu) And &H80S Then
 
             testArrowKeys = 0
             Exit Function
@@ -515,7 +515,12 @@ Partial Friend Class frmMain
 
 
         If filename = "" Then Exit Sub
-        theSaveFile = My.Computer.FileSystem.OpenTextFileWriter(filename, False)
+        Try
+            theSaveFile = My.Computer.FileSystem.OpenTextFileWriter(filename, False)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         ' This file has only two header lines, without the file name or blank line used by the
         ' watts export.
         theSaveFile.WriteLine("Power data points (in volts) for: " & currentPulse.title & vbTab & DateString & " " & TimeString)

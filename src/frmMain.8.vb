@@ -183,6 +183,11 @@ Partial Class frmMain
         currentPulse = thePulse
         currentPulse.addPoint(0.0, 0.0)
 
+        ' The form's handlers are added once, however many pulses are made.
+        RemoveHandler MyBase.MouseMove, AddressOf plotArea_MouseMove
+        RemoveHandler MyBase.MouseDown, AddressOf plotArea_MouseDown
+        RemoveHandler MyBase.MouseUp, AddressOf plotArea_MouseUp
+        RemoveHandler MyBase.Paint, AddressOf plotArea_Paint
         AddHandler MyBase.MouseMove, AddressOf plotArea_MouseMove
         AddHandler MyBase.MouseDown, AddressOf plotArea_MouseDown
         AddHandler MyBase.MouseUp, AddressOf plotArea_MouseUp
@@ -446,16 +451,19 @@ Partial Class frmMain
         Application.DoEvents()
 
         theStream = New FileStream(fileName, FileMode.Create)
-        FormatBinary.Serialize(theStream, My.Application.Info.Version.Major)
-        FormatBinary.Serialize(theStream, tabPulsePlots.TabCount)
+        ' A failure still closes the file and restores the label's colour before it reaches the caller.
+        Try
+            FormatBinary.Serialize(theStream, My.Application.Info.Version.Major)
+            FormatBinary.Serialize(theStream, tabPulsePlots.TabCount)
 
-        For Each thePulse As PulseClass In pulseList
-            FormatBinary.Serialize(theStream, thePulse)
-        Next
-
-        theStream.Close()
+            For Each thePulse As PulseClass In pulseList
+                FormatBinary.Serialize(theStream, thePulse)
+            Next
+        Finally
+            theStream.Close()
+            openFilenameLabel.BackColor = captionColor
+        End Try
         openFilenameLabel.Text = Path.GetFileName(fileName)
-        openFilenameLabel.BackColor = captionColor
         dirty = False
     End Sub
 

@@ -56,7 +56,8 @@ Public Class funcGenShapeDialog
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
-        createWaveform()
+        ' A rejected value has shown its message; the dialog stays open to correct it.
+        If Not createWaveform() Then Exit Sub
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -178,14 +179,14 @@ Public Class funcGenShapeDialog
                     ' Create a sine wave of the specified parameters
                     Dim dbNumCycles As Double = dFrequency
                     ' Resolution is in microseconds and this converts it to seconds. Below 10 Hz
-                    ' the spacing is ten times wider.
+                    ' the spacing is ten times wider, below 3 Hz a hundred times.
                     Dim dbLengthPerPoint As Double = frmMain.currentPulse.resolution * 0.000001
 
                     Select Case dFrequency
-                        Case Is < 10
-                            dbLengthPerPoint *= 10
                         Case Is < 3
                             dbLengthPerPoint *= 100
+                        Case Is < 10
+                            dbLengthPerPoint *= 10
                     End Select
 
                     ' Figure out how many points we need to make the sine wave
@@ -280,6 +281,7 @@ Public Class funcGenShapeDialog
         frmMain.fit()
         Cursor.Current = Cursors.Default
         frmMain.selectRunMode(frmMain.runModes.funcGen)
+        Return True
     End Function
 
 End Class

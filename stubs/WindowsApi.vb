@@ -19,7 +19,7 @@ Public Module WindowsApi
     Public Function GetKeyState(ByVal nVirtKey As Integer) As Short
         WatchKeys()
         Dim vk As Integer = nVirtKey And &HFF
-        If vk = Keys.Menu OrElse nVirtKey = Keys.Alt Then
+        If vk = Keys.Menu Then
             Return If((Control.ModifierKeys And Keys.Alt) <> 0, &H80S, 0S)
         End If
         If vk = Keys.ControlKey Then Return If((Control.ModifierKeys And Keys.Control) <> 0, &H80S, 0S)
