@@ -162,6 +162,8 @@ Partial Friend Class frmMain
                         currentPulse.frequency = Double.Parse(label)
                     Catch ex As Exception
                         Beep()
+                        ' The box shows the kept rate, which funcGenConfig parses.
+                        tbSetFrequency.Text = currentPulse.getFrequencyString
                     End Try
                     GoTo finishEdit
                 ElseIf tbHasFocus.Equals(tbSetBurstCount) Then

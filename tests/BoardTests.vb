@@ -122,7 +122,7 @@ Public Class BoardTests
     Public Sub BurstCountAndRateKeepTheirValuesWhenASignOrAPointIsTypedAlone()
         f.cmdRunMode(1).PerformClick()
         Dim count = f.currentPulse.burstCount, rate = f.currentPulse.frequency
-        For Each typed In {"+", "-", ".", "+."}
+        For Each typed In {"+", "-", "+.", "."}
             For Each box In {f.tbSetBurstCount, f.tbSetFrequency}
                 MainWindow.Run(f, "pointData_Enter", box, EventArgs.Empty)
                 box.Text = typed
@@ -132,6 +132,7 @@ Public Class BoardTests
         Assert.That(f.currentPulse.burstCount, [Is].EqualTo(count))
         Assert.That(f.tbSetBurstCount.Text, [Is].EqualTo(Str(count)))
         Assert.That(f.currentPulse.frequency, [Is].EqualTo(rate))
+        Assert.That(Val(f.tbSetFrequency.Text), [Is].EqualTo(rate))
     End Sub
 
     <Test>
