@@ -451,7 +451,8 @@ Partial Class frmMain
         Application.DoEvents()
 
         theStream = New FileStream(fileName, FileMode.Create)
-        ' A failure still closes the file and restores the label's colour before it reaches the caller.
+        ' A failure still closes the file and restores the label's colour before it reaches the
+        ' caller.
         Try
             FormatBinary.Serialize(theStream, My.Application.Info.Version.Major)
             FormatBinary.Serialize(theStream, tabPulsePlots.TabCount)
