@@ -2,10 +2,10 @@
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
 		MyBase.New()
-		fmrIOisInitializing = True
+		frmIOisInitializing = True
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
-		fmrIOisInitializing = False
+		frmIOisInitializing = False
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

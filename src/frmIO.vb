@@ -1,7 +1,7 @@
 Friend Class frmIO
 	Inherits System.Windows.Forms.Form
 
-    Public fmrIOisInitializing As Boolean
+    Public frmIOisInitializing As Boolean
     Dim outputButtonUp As Boolean
     Public IOtextSizeLimit As Integer = 15
 
@@ -99,7 +99,7 @@ Friend Class frmIO
     Private Sub frmIO_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' This runs on every activation, so the window always snaps back to the saved position.
         Location = My.Settings.IOwinLoc
-        fmrIOisInitializing = False
+        frmIOisInitializing = False
     End Sub
 	
     Private Sub frmIO_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -123,7 +123,7 @@ Friend Class frmIO
     Private Sub frmIO_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
 
         ' While the flag is set, moves are not written to the settings.
-        If fmrIOisInitializing Then Exit Sub
+        If frmIOisInitializing Then Exit Sub
         My.Settings.IOwinLoc = Location
 
     End Sub

@@ -435,7 +435,7 @@ Partial Friend Class frmMain
             If tabUserMode.SelectedIndex = 3 AndAlso scopeMeasureMode = 1 Then 'measure frequency between edges
                 ' Frequency is 1 over the time between edges. For example, 1000 µs gives 1000 Hz.
                 Dim FF As Double = (1 / (tx * 0.000001))
-                lblLeftTime.Text = String.Format("{0:0.00} Hz", FF)
+                tbLeftTime.Text = String.Format("{0:0.00} Hz", FF)
             Else
                 ' Microseconds are used only below 10000 at timeScale 1. Otherwise milliseconds
                 ' are used below one second, and seconds above that.
@@ -448,10 +448,10 @@ Partial Friend Class frmMain
                         ts = Format(tx * 0.000001, "0.000") & " S"
                     End If
                 End If
-                lblLeftTime.Text = String.Format("Δ" & ts & vbCrLf & "Δ{0:0} W", a)
+                tbLeftTime.Text = String.Format("Δ" & ts & vbCrLf & "Δ{0:0} W", a)
             End If
         Else
-            lblLeftTime.Text = pp.getTimeString & Environment.NewLine & pp.getPowerString
+            tbLeftTime.Text = pp.getTimeString & Environment.NewLine & pp.getPowerString
         End If
         ' Within 5 pixels of the left edge, the time line scrolls left by the overshoot. Past the
         ' right edge, it scrolls right. Errors while scrolling or placing the label are ignored.
@@ -464,7 +464,7 @@ Partial Friend Class frmMain
                         hscrlTimeLine.Value = DisplayTools.inRangeInt(hscrlTimeLine.Value + pp.plotPosition.X - 5, hscrlTimeLine.Minimum, hscrlTimeLine.Maximum)
                     End If
                 End If
-                lblLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (lblLeftTime.Width / 2))
+                tbLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (tbLeftTime.Width / 2))
             Catch
             End Try
         Else
@@ -472,22 +472,22 @@ Partial Friend Class frmMain
                 Try
                     If autoScroll Then _
                     hscrlTimeLine.Value = DisplayTools.inRangeInt(CInt(hscrlTimeLine.Value + pp.plotPosition.X - currentPulse.plotArea.Bounds.Width + 5), hscrlTimeLine.Minimum, hscrlTimeLine.Maximum)
-                    lblLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (lblLeftTime.Width / 2))
+                    tbLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (tbLeftTime.Width / 2))
                 Catch
                 End Try
             Else
                 If autoScroll And (currentDataPoint = 0) And Not fitWasClicked Then hscrlTimeLine.Value = 0
-                lblLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (lblLeftTime.Width / 2))
+                tbLeftTime.Left = CInt(tabPulsePlots.Location.X + pp.plotPosition.X - (tbLeftTime.Width / 2))
             End If
         End If
     End Sub
 
     Public Sub updateTimeLabels()
-        lblLeftTime.Text = Format(CSng(hscrlTimeLine.Value / xScale * timeScale), timeFormat) & Environment.NewLine & timeLabel
-        lblLeftTime.Left = CInt(tabPulsePlots.Location.X - (lblLeftTime.Width / 2))
+        tbLeftTime.Text = Format(CSng(hscrlTimeLine.Value / xScale * timeScale), timeFormat) & Environment.NewLine & timeLabel
+        tbLeftTime.Left = CInt(tabPulsePlots.Location.X - (tbLeftTime.Width / 2))
         lblRightTime.Text = Format(((currentPulse.plotArea.Bounds.Width - 5 + hscrlTimeLine.Value) / xScale * timeScale), timeFormat) & Environment.NewLine & timeLabel
         lblRightTime.Visible = True
-        frmZoom.Text = "Display/Zoom (" & Format(xScale, "#.###") & ")"
+        frameZoom.Text = "Display/Zoom (" & Format(xScale, "#.###") & ")"
         lblTimeGridUnits.Text = timeLabel
         autoSizeTimeScroll()
 
@@ -542,8 +542,8 @@ Partial Friend Class frmMain
     End Sub
 
     Public Sub setTimeLabel(ByRef theTime As Integer)
-        lblLeftTime.Text = Format(Str(hscrlTimeLine.Value * timeScale), timeFormat) & vbCr & timeLabel
-        lblLeftTime.Left = CInt(currentPulse.plotArea.Bounds.Left - (lblLeftTime.Width / 2))
+        tbLeftTime.Text = Format(Str(hscrlTimeLine.Value * timeScale), timeFormat) & vbCr & timeLabel
+        tbLeftTime.Left = CInt(currentPulse.plotArea.Bounds.Left - (tbLeftTime.Width / 2))
         lblRightTime.Text = Format(Str((hscrlTimeLine.Value + (currentPulse.plotArea.Bounds.Width / xScale)) * timeScale), timeFormat) & Environment.NewLine & timeLabel
         lblRightTime.Visible = True
     End Sub

@@ -603,7 +603,7 @@ Partial Friend Class frmMain
     Public Sub mnuIO_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuIO.Click
 
         'suppress some of the checks in the UI change_event handlers
-        frmIO.fmrIOisInitializing = True
+        frmIO.frmIOisInitializing = True
 
         frmIO.Show()
         frmIO.Select()

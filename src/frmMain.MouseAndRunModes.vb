@@ -191,7 +191,7 @@ Partial Friend Class frmMain
         dirty = True
     End Sub
 
-    Private Sub DeletePointToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeletePointToolStripMenuItem.Click
+    Private Sub DeletePointToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeletePointToolStripMenuItem.Click
         currentPulse.deleteSelection()
         updateDataPoint(False)
         dirty = True
@@ -316,7 +316,7 @@ Partial Friend Class frmMain
                             End If
                             ' Shows time and power differences of the clicked segment on two
                             ' lines.
-                            lblLeftTime.Text = String.Format("Δ" & txtTemp & Chr(13) & Chr(10) & "Δ{0:0}W", dblTemp)
+                            tbLeftTime.Text = String.Format("Δ" & txtTemp & Chr(13) & Chr(10) & "Δ{0:0}W", dblTemp)
                         End If
                     End If
                     stretchLineValid = True

@@ -444,11 +444,11 @@ finishEdit:
             ' the zoom frame shows OVERZOOM in orange.
             If lastLocationTime < &H7FFD Then
                 hscrlTimeLine.Maximum = inRangeInt(lastLocationTime, 1, 32000)
-                If frmZoom.ForeColor <> SystemColors.ControlText Then _
-                    frmZoom.ForeColor = SystemColors.ControlText
+                If frameZoom.ForeColor <> SystemColors.ControlText Then _
+                    frameZoom.ForeColor = SystemColors.ControlText
             Else
-                frmZoom.ForeColor = Color.Orange
-                frmZoom.Text = "OVERZOOM (" & Format(xScale, "#.###") & ")"
+                frameZoom.ForeColor = Color.Orange
+                frameZoom.Text = "OVERZOOM (" & Format(xScale, "#.###") & ")"
             End If
         Catch ex As Exception
             Debug.Print("autoSizeTimeScroll failed: " & ex.Message)
@@ -567,16 +567,16 @@ finishEdit:
     End Sub
 
     Public Sub createPoint(ByRef timeVal As Integer, ByRef watts As Integer, Optional ByVal saveUndo As Boolean = True)
-        Dim curpulse_pulse As pulsePoint = New RENLAVIO.pulsePoint
+        Dim newPoint As pulsePoint = New RENLAVIO.pulsePoint
 
         ' The undo snapshot is taken before the point is added, so undo removes it. The new point
         ' is selected.
         If saveUndo Then currentPulse.saveUndoList()
 
-        curpulse_pulse.location.X = timeVal
-        curpulse_pulse.location.Y = watts
-        curpulse_pulse.inSelection = True
-        currentPulse.addPoint(curpulse_pulse)
+        newPoint.location.X = timeVal
+        newPoint.location.Y = watts
+        newPoint.inSelection = True
+        currentPulse.addPoint(newPoint)
     End Sub
 
     Public Sub drawSelectionRect(ByVal ULpt As Point, ByVal BRpt As Point)

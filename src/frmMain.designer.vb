@@ -34,7 +34,7 @@ Partial Class frmMain
     Public WithEvents _cmdFit_0 As System.Windows.Forms.Button
 	Public WithEvents hscrlZoom As System.Windows.Forms.HScrollBar
 	Public WithEvents _cmdFit_1 As System.Windows.Forms.Button
-	Public WithEvents frmZoom As System.Windows.Forms.GroupBox
+	Public WithEvents frameZoom As System.Windows.Forms.GroupBox
 	Public WithEvents hscrlTimeLine As System.Windows.Forms.HScrollBar
     Public WithEvents Label7 As System.Windows.Forms.Label
     Public WithEvents Label8 As System.Windows.Forms.Label
@@ -102,7 +102,7 @@ Partial Class frmMain
         Me._cmdFit_0 = New System.Windows.Forms.Button
         Me.hscrlZoom = New System.Windows.Forms.HScrollBar
         Me._cmdFit_1 = New System.Windows.Forms.Button
-        Me.frmZoom = New System.Windows.Forms.GroupBox
+        Me.frameZoom = New System.Windows.Forms.GroupBox
         Me.hscrlTimeLine = New System.Windows.Forms.HScrollBar
         Me.Label7 = New System.Windows.Forms.Label
         Me.Label8 = New System.Windows.Forms.Label
@@ -184,7 +184,7 @@ Partial Class frmMain
         Me.TabPageDefault = New System.Windows.Forms.TabPage
         Me.tabPulsePlots = New System.Windows.Forms.TabControl
         Me.VerticalScaleScroll = New System.Windows.Forms.VScrollBar
-        Me.lblLeftTime = New System.Windows.Forms.TextBox
+        Me.tbLeftTime = New System.Windows.Forms.TextBox
         Me.lblRightTime = New System.Windows.Forms.Label
         Me.tbNotes = New System.Windows.Forms.TextBox
         Me.Frame1 = New System.Windows.Forms.GroupBox
@@ -232,7 +232,7 @@ Partial Class frmMain
         Me.PreferencesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem
         Me.HotkeysToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.zzz = New System.Windows.Forms.ToolStripSeparator
+        Me.mnuSpacer3 = New System.Windows.Forms.ToolStripSeparator
         Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuHelpTop = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuEndDrawing = New System.Windows.Forms.ToolStripMenuItem
@@ -297,7 +297,7 @@ Partial Class frmMain
         Me.optSampleMode = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray(Me.components)
         Me.optUnits = New Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray(Me.components)
         Me.Frame6.SuspendLayout()
-        Me.frmZoom.SuspendLayout()
+        Me.frameZoom.SuspendLayout()
         Me.frameOutputMode.SuspendLayout()
         Me.boxLocalControls.SuspendLayout()
         Me.GroupBox5.SuspendLayout()
@@ -411,18 +411,18 @@ Partial Class frmMain
         Me.ToolTip1.SetToolTip(Me._cmdFit_1, "Zoom 1, scrolled to the start")
         Me._cmdFit_1.UseVisualStyleBackColor = False
         '
-        'frmZoom
+        'frameZoom
         '
-        Me.frmZoom.Controls.Add(Me._cmdFit_0)
-        Me.frmZoom.Controls.Add(Me.hscrlZoom)
-        Me.frmZoom.Controls.Add(Me._cmdFit_1)
-        Me.frmZoom.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.frmZoom.Location = New System.Drawing.Point(312, 532)
-        Me.frmZoom.Name = "frmZoom"
-        Me.frmZoom.Size = New System.Drawing.Size(424, 48)
-        Me.frmZoom.TabIndex = 6
-        Me.frmZoom.TabStop = False
-        Me.frmZoom.Text = "Display/Zoom"
+        Me.frameZoom.Controls.Add(Me._cmdFit_0)
+        Me.frameZoom.Controls.Add(Me.hscrlZoom)
+        Me.frameZoom.Controls.Add(Me._cmdFit_1)
+        Me.frameZoom.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.frameZoom.Location = New System.Drawing.Point(312, 532)
+        Me.frameZoom.Name = "frameZoom"
+        Me.frameZoom.Size = New System.Drawing.Size(424, 48)
+        Me.frameZoom.TabIndex = 6
+        Me.frameZoom.TabStop = False
+        Me.frameZoom.Text = "Display/Zoom"
         '
         'hscrlTimeLine
         '
@@ -1222,17 +1222,17 @@ Partial Class frmMain
         Me.VerticalScaleScroll.TabIndex = 4
         Me.VerticalScaleScroll.Visible = False
         '
-        'lblLeftTime
+        'tbLeftTime
         '
-        Me.lblLeftTime.BackColor = System.Drawing.SystemColors.Control
-        Me.lblLeftTime.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.lblLeftTime.Location = New System.Drawing.Point(312, 498)
-        Me.lblLeftTime.Multiline = True
-        Me.lblLeftTime.Name = "lblLeftTime"
-        Me.lblLeftTime.Size = New System.Drawing.Size(80, 30)
-        Me.lblLeftTime.TabIndex = 5
-        Me.lblLeftTime.TabStop = False
-        Me.lblLeftTime.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.tbLeftTime.BackColor = System.Drawing.SystemColors.Control
+        Me.tbLeftTime.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.tbLeftTime.Location = New System.Drawing.Point(312, 498)
+        Me.tbLeftTime.Multiline = True
+        Me.tbLeftTime.Name = "tbLeftTime"
+        Me.tbLeftTime.Size = New System.Drawing.Size(80, 30)
+        Me.tbLeftTime.TabIndex = 5
+        Me.tbLeftTime.TabStop = False
+        Me.tbLeftTime.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'lblRightTime
         '
@@ -1367,10 +1367,10 @@ Partial Class frmMain
         Me.mnuHelp.Text = "&Help"
         Me.HotkeysToolStripMenuItem.Name = "HotkeysToolStripMenuItem"
         Me.HotkeysToolStripMenuItem.Text = "Hot&keys"
-        Me.zzz.Name = "zzz"
+        Me.mnuSpacer3.Name = "mnuSpacer3"
         Me.mnuAbout.Name = "mnuAbout"
         Me.mnuAbout.Text = "&About"
-        Me.mnuHelpTop.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelp, Me.HotkeysToolStripMenuItem, Me.zzz, Me.mnuAbout})
+        Me.mnuHelpTop.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuHelp, Me.HotkeysToolStripMenuItem, Me.mnuSpacer3, Me.mnuAbout})
         Me.mnuHelpTop.Name = "mnuHelpTop"
         Me.mnuHelpTop.Text = "Help"
         '
@@ -1548,8 +1548,8 @@ Partial Class frmMain
         Me.Controls.Add(Me.Frame6)
         Me.Controls.Add(Me.hscrlTimeLine)
         Me.Controls.Add(Me.VerticalScaleScroll)
-        Me.Controls.Add(Me.lblLeftTime)
-        Me.Controls.Add(Me.frmZoom)
+        Me.Controls.Add(Me.tbLeftTime)
+        Me.Controls.Add(Me.frameZoom)
         Me.Controls.Add(Me.Frame1)
         Me.Controls.Add(Me.lblRightTime)
         Me.Controls.Add(Me.StatusStrip1)
@@ -1562,7 +1562,7 @@ Partial Class frmMain
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "RENLAVIO"
         Me.Frame6.ResumeLayout(False)
-        Me.frmZoom.ResumeLayout(False)
+        Me.frameZoom.ResumeLayout(False)
         Me.frameOutputMode.ResumeLayout(False)
         Me.boxLocalControls.ResumeLayout(False)
         Me.GroupBox5.ResumeLayout(False)

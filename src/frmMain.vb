@@ -55,7 +55,7 @@ Partial Friend Class frmMain
     ''' <summary>
     ''' This separator has no events or code of its own.
     ''' </summary>
-    Private WithEvents zzz As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents mnuSpacer3 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents mnuHelpTop As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents mnuEndDrawing As System.Windows.Forms.ToolStripMenuItem
@@ -68,10 +68,10 @@ Partial Friend Class frmMain
     Private WithEvents DeletePointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InsertPointToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     ''' <summary>
-    ''' Despite the lbl prefix this is a TextBox, so unlike lblRightTime it accepts typing and
-    ''' raises TextBox events such as TextChanged.
+    ''' Unlike lblRightTime this is a TextBox, so it accepts typing and raises TextBox events such
+    ''' as TextChanged.
     ''' </summary>
-    Private WithEvents lblLeftTime As System.Windows.Forms.TextBox
+    Private WithEvents tbLeftTime As System.Windows.Forms.TextBox
     Private WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Private WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Private WithEvents openFilenameLabel As System.Windows.Forms.ToolStripStatusLabel

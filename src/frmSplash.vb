@@ -1,6 +1,6 @@
 Public NotInheritable Class frmSplash
 
-    Private Sub SplashScreen1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSplash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If My.Application.Info.Title <> "" Then
             ApplicationTitle.Text = My.Application.Info.Title

@@ -348,7 +348,7 @@ Public Class BoardTests
         DuringLoop(Function() doingSelection,
                    Sub() MainWindow.Run(f, "plotArea_MouseMove", f.currentPulse.plotArea, left(150, 140)),
                    Sub() MainWindow.Run(f, "plotArea_MouseUp", f.currentPulse.plotArea, left(150, 140)))
-        Assert.That(MainWindow.Part(Of TextBox)(f, "lblLeftTime").Text, [Is].EqualTo(shown))
+        Assert.That(MainWindow.Part(Of TextBox)(f, "tbLeftTime").Text, [Is].EqualTo(shown))
     End Sub
 
     <Test>

@@ -190,7 +190,7 @@ Public Class ViewAndFileTests
         Assert.That(xScale, [Is].EqualTo(0.64).Within(0.000001))
         f.hscrlTimeLine.Value = 64
         MainWindow.Run(f, "hscrlTimeLine_Scroll", f.hscrlTimeLine, New ScrollEventArgs(ScrollEventType.EndScroll, 64))
-        Assert.That(MainWindow.Part(Of TextBox)(f, "lblLeftTime").Text, [Is].EqualTo("100" & Environment.NewLine & "µSec"))
+        Assert.That(MainWindow.Part(Of TextBox)(f, "tbLeftTime").Text, [Is].EqualTo("100" & Environment.NewLine & "µSec"))
         Assert.That(MainWindow.Part(Of Label)(f, "lblRightTime").Text, [Is].EqualTo("733" & Environment.NewLine & "µSec"))
         MainWindow.Press(f, Keys.Z Or Keys.Shift)
         Assert.That(xScale, [Is].EqualTo(0.32).Within(0.000001))
