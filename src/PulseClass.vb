@@ -238,7 +238,7 @@ Option Explicit On
     Public ReadOnly Property maxTime() As Integer
         Get
             ' Example: resolution 2 gives 256000.
-            Return resolution * 128000
+            Return resolution * MAXRAWPOINTS
         End Get
     End Property
     Public Property notes() As String
@@ -465,7 +465,7 @@ Option Explicit On
         End If
 
         'CW runs only change the CW power level
-        If frmMain.currentPulse.runMode = 3 Then
+        If frmMain.currentPulse.runMode = frmMain.runModes.cw Then
             ' In this run mode only the CW level moves; the cwWatts setter clamps it to
             ' 0..laserPower.
             frmMain.currentPulse.cwWatts += powerDelta
@@ -525,7 +525,7 @@ Option Explicit On
         Try
             limits.right = Me.afterPt(frmMain.currentPulse.lastSelected()).location.X
         Catch
-            limits.right = 128000 * resolution
+            limits.right = MAXRAWPOINTS * resolution
         End Try
 
         ' Pixel Y grows downward, so power is laserPower minus the scaled pixel. Example:
@@ -613,7 +613,7 @@ Option Explicit On
 
             tempNdx = New pulsePoint
             'show vertical and horizontal lines of dashes
-            If ioFunctions._gridDisplayType = 0 Then
+            If ioFunctions._gridDisplayType = frmMain.GridTypes.LINES Then
                 ' Grid lines closer than 5 pixels apart are not drawn.
                 If pixelsPerGridX > 5 Then
                     tempNdx.time = 0
@@ -628,7 +628,7 @@ Option Explicit On
                     Next
                 End If
 
-            ElseIf ioFunctions._gridDisplayType = 1 Then
+            ElseIf ioFunctions._gridDisplayType = frmMain.GridTypes.DOTS Then
                 'show dots where the grid lines cross
                 tempNdx.time = 0
                 Do Until tempNdx.plotPosition.X >= plotArea.Bounds.Width + 10
@@ -675,7 +675,7 @@ Option Explicit On
         Me.drawGrid(gr)
 
         '<<< feedback data
-        If (numScopePoints <> 0) And (frmMain.tabUserMode.SelectedIndex = 3 Or (frmMain.chkShowFdbk.Enabled And frmMain.chkShowFdbk.Checked)) Then
+        If (numScopePoints <> 0) And (frmMain.tabUserMode.SelectedIndex = frmMain.UserModes.PulseScope Or (frmMain.chkShowFdbk.Enabled And frmMain.chkShowFdbk.Checked)) Then
             ' clear() zeroes numScopePoints, which hides this trace.
             fdbkPulse.Draw(gr)
         End If
@@ -760,7 +760,7 @@ Option Explicit On
                     ' Markers and selection highlights are drawn only on tab index 2. Inside,
                     ' firstPt is the local flag, so Me.firstPt is needed to reach the pulse's
                     ' first point. The ring marks a point sitting exactly on its predecessor.
-                    If frmMain.tabUserMode.SelectedIndex = 2 Then
+                    If frmMain.tabUserMode.SelectedIndex = frmMain.UserModes.DesignEdit Then
                         'generic current point on the plot
                         gr.DrawEllipse(Pens.Green, CInt(aPoint.plotPosition.X - 3), CInt(aPoint.plotPosition.Y - 3), 6, 6)
                         'mark overlapped points
@@ -810,7 +810,7 @@ Option Explicit On
 
         difference = Me.afterPt(thePt)
         If difference Is Nothing Then
-            higher.location.X = CInt((128000 * resolution))
+            higher.location.X = MAXRAWPOINTS * resolution
         Else
             higher = difference
         End If
@@ -879,7 +879,7 @@ Option Explicit On
             ' maxTime.
             temp.right = afterPt(frmMain.currentPulse.lastSelected()).location.X - last.location.X
         Catch
-            temp.right = 128000 * resolution
+            temp.right = MAXRAWPOINTS * resolution
         End Try
 
         temp.top = _laserPower - high

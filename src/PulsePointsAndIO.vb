@@ -213,7 +213,7 @@ End Class
         ' The grid is drawn before the null check, so it still shows when there is no feedback
         ' data.
         If (frmMain.IsInitializing) Or ((Not (currentRunningTab = frmMain.tabPulsePlots.SelectedIndex))) Then Exit Sub
-        If frmMain.tabUserMode.SelectedIndex = 3 Then drawGrid(gr)
+        If frmMain.tabUserMode.SelectedIndex = frmMain.UserModes.PulseScope Then drawGrid(gr)
         If (fbkPulseVolts Is Nothing) Or (gr Is Nothing) Then Exit Sub
         thisPen = New System.Drawing.Pen(_fdbkColorPen, 1)
         Dim EnergyperUnitVoltage As Double
@@ -268,7 +268,7 @@ End Class
             x = New pulsePoint
             ' Type 0 draws full dotted lines, while type 1 draws only short marks j pixels wide at
             ' the crossings.
-            If _gridDisplayType = 0 Then
+            If _gridDisplayType = frmMain.GridTypes.LINES Then
 
                 'Draw vertical lines
                 x.time = 0
@@ -284,7 +284,7 @@ End Class
                     gr.DrawLine(myPen, 5, CInt(t) + 5, plotSize + 5, CInt(t) + 5)
                 Next t
 
-            ElseIf _gridDisplayType = 1 Then
+            ElseIf _gridDisplayType = frmMain.GridTypes.DOTS Then
 
                 x.time = 0
                 Do While x.plotPosition.X < (plotSize + 10)

@@ -10,7 +10,7 @@ Partial Friend Class frmMain
 
     Private Sub cmdNextPrev_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNextPrev.Click
         Dim Index As Short = cmdNextPrev.GetIndex(eventSender)
-        If tabUserMode.SelectedIndex = 3 Then
+        If tabUserMode.SelectedIndex = UserModes.PulseScope Then
             Dim x As Short
             ' On the scope tab the buttons step the time line by 50 instead of moving between
             ' points. The upper clamp is Maximum - LargeChange + 1 because that is the highest
@@ -138,7 +138,7 @@ Partial Friend Class frmMain
                 ' time.
                 t = p_in / timeScale
                 'pulse duration can't extend farther than the right edge of the screen
-                t = DisplayTools.inRangeLong(t, 0, (128000 * currentPulse.resolution) - t_in)
+                t = DisplayTools.inRangeLong(t, 0, (MAXRAWPOINTS * currentPulse.resolution) - t_in)
                 tbWattageSet.Enabled = True
                 p_in = doQuery(tbWattageSet, lastYresponse)
                 lastYresponse = p_in
@@ -160,7 +160,7 @@ Partial Friend Class frmMain
                 lastSpaceResponse = p_in
                 t = p_in / timeScale
                 'pulse duration can't extend farther than the right edge of the screen
-                t = DisplayTools.inRangeLong(t, 0, (128000 * currentPulse.resolution) - t_in)
+                t = DisplayTools.inRangeLong(t, 0, (MAXRAWPOINTS * currentPulse.resolution) - t_in)
                 ' A zero-length space adds no point, which avoids two points at the same time.
                 If t > 0 Then createPoint(t_in + t, 0, True)
                 fit()
@@ -432,7 +432,7 @@ Partial Friend Class frmMain
             ' gives watts.
             tx = CDbl(dragRect.Width / xScale)
             a = (dragRect.Height * yScale)
-            If tabUserMode.SelectedIndex = 3 AndAlso scopeMeasureMode = 1 Then 'measure frequency between edges
+            If tabUserMode.SelectedIndex = UserModes.PulseScope AndAlso scopeMeasureMode = measureTypes.frequency Then 'measure frequency between edges
                 ' Frequency is 1 over the time between edges. For example, 1000 µs gives 1000 Hz.
                 Dim FF As Double = (1 / (tx * 0.000001))
                 tbLeftTime.Text = String.Format("{0:0.00} Hz", FF)

@@ -71,7 +71,7 @@ Partial Friend Class frmMain
 
         'arrow key support for data point editing on pulse screen
         ' (not while in sketch mode)
-        If tabUserMode.SelectedIndex = 2 Then
+        If tabUserMode.SelectedIndex = UserModes.DesignEdit Then
 
 
             If editMode = editModeValues.SKETCH Then
@@ -112,8 +112,8 @@ Partial Friend Class frmMain
 
                 ' Points move only when an arrow is down and the pulse is not in runMode 4, unless
                 ' recycleMode is set.
-                If tabUserMode.SelectedIndex = 2 _
-                    And Not (currentPulse.runMode = 4 And Not recycleMode) _
+                If tabUserMode.SelectedIndex = UserModes.DesignEdit _
+                    And Not (currentPulse.runMode = runModes.funcGen And Not recycleMode) _
                     And Not arrows = 0 Then
 
                     ' The snapshot is taken before the move, so each arrow press becomes its own
@@ -168,8 +168,8 @@ Partial Friend Class frmMain
 
         'CW mode arrow keys change power
         'Arrow keys only work if the special InLab tab is selected, and the mode is CW
-        If ((tabUserMode.SelectedIndex = 0 And My.Settings.screenClickSetsPower) _
-                    Or (tabUserMode.SelectedIndex = 2)) _
+        If ((tabUserMode.SelectedIndex = UserModes.Run And My.Settings.screenClickSetsPower) _
+                    Or (tabUserMode.SelectedIndex = UserModes.DesignEdit)) _
                     And (runMode = runModes.cw Or runMode = runModes.funcGen) Then
 
             Dim theRectangle As Rectangle = currentPulse.plotArea.Bounds
@@ -203,10 +203,10 @@ Partial Friend Class frmMain
         Select Case KeyCode0
 
             Case Keys.PageDown
-                If tabUserMode.SelectedIndex = 2 Then cmdNextPrev_Click(cmdNextPrev.Item(1), New System.EventArgs())
+                If tabUserMode.SelectedIndex = UserModes.DesignEdit Then cmdNextPrev_Click(cmdNextPrev.Item(1), New System.EventArgs())
 
             Case Keys.PageUp
-                If tabUserMode.SelectedIndex = 2 Then cmdNextPrev_Click(cmdNextPrev.Item(0), New System.EventArgs())
+                If tabUserMode.SelectedIndex = UserModes.DesignEdit Then cmdNextPrev_Click(cmdNextPrev.Item(0), New System.EventArgs())
 
             ' Setting clearSelection first leaves only the first point selected. This assumes the
             ' pulse has at least one point.

@@ -123,7 +123,7 @@ Partial Friend Class frmMain
 
         currentPulse.plotArea.Focus()
 
-        tabUserMode.SelectTab(0)
+        tabUserMode.SelectTab(UserModes.Run)
         AddHandler Timer2.Tick, AddressOf Timer2_Tick
         Timer2.Interval = 500
 
@@ -335,7 +335,7 @@ Partial Friend Class frmMain
     Sub setEditLocking(ByVal state As Boolean)
         tabUserMode.Enabled = Not state
         setMenuState(Not state)
-        tabUserMode.SelectTab(0)
+        tabUserMode.SelectTab(UserModes.Run)
         tabPulsePlots.Enabled = Not state
         ' Locking also disables the startup-mode buttons so the startup mode can't be changed
         ' while editing is locked.

@@ -35,17 +35,17 @@ Partial Friend Class frmMain
 
 
     Private Sub mnuLineGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLineGrid.Click
-        My.Settings.gridDisplayType = 0
+        My.Settings.gridDisplayType = GridTypes.LINES
         ' Settings and the cached field are kept in step.
-        ioFunctions._gridDisplayType = 0
+        ioFunctions._gridDisplayType = GridTypes.LINES
         mnuLineGrid.Checked = True
         mnuDotGrid.Checked = False
         currentPulse.draw()
     End Sub
 
     Private Sub mnuDotGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDotGrid.Click
-        My.Settings.gridDisplayType = 1
-        ioFunctions._gridDisplayType = 1
+        My.Settings.gridDisplayType = GridTypes.DOTS
+        ioFunctions._gridDisplayType = GridTypes.DOTS
         mnuLineGrid.Checked = False
         mnuDotGrid.Checked = True
         currentPulse.draw()
@@ -229,15 +229,15 @@ Partial Friend Class frmMain
         currentPulse.plotArea.Focus()
 
         ' handle screen click
-        If (((tabUserMode.SelectedIndex = 0) Or (tabUserMode.SelectedIndex = 2)) And ((runMode = runModes.cw) Or (runMode = runModes.funcGen And recycleMode = False))) Then
+        If (((tabUserMode.SelectedIndex = UserModes.Run) Or (tabUserMode.SelectedIndex = UserModes.DesignEdit)) And ((runMode = runModes.cw) Or (runMode = runModes.funcGen And recycleMode = False))) Then
             Select Case Index
                 Case 1
                     ' While a function generator runs on tab 0, clicks are ignored.
-                    If cmdRunPulser.BackColor = Color.Lime And runMode = runModes.funcGen And recycleMode = False And tabUserMode.SelectedIndex = 0 Then
+                    If cmdRunPulser.BackColor = Color.Lime And runMode = runModes.funcGen And recycleMode = False And tabUserMode.SelectedIndex = UserModes.Run Then
                         Exit Sub
-                    ElseIf (tabUserMode.SelectedIndex = 2 Or ((tabUserMode.SelectedIndex = 0) And My.Settings.screenClickSetsPower)) Then
+                    ElseIf (tabUserMode.SelectedIndex = UserModes.DesignEdit Or ((tabUserMode.SelectedIndex = UserModes.Run) And My.Settings.screenClickSetsPower)) Then
                         setPowerWithMouse(Y)
-                        If cwSketchPower And tabUserMode.SelectedIndex = 0 Then setWattage(currentPulse.cwWatts)
+                        If cwSketchPower And tabUserMode.SelectedIndex = UserModes.Run Then setWattage(currentPulse.cwWatts)
                         Exit Sub
                     End If
                 Case 2
@@ -254,7 +254,7 @@ Partial Friend Class frmMain
 
         ' Point editing only happens on tabs 2 and 3. A left click on tab 3 just records the
         ' position.
-        If tabUserMode.SelectedIndex <> 2 And tabUserMode.SelectedIndex <> 3 Then Exit Sub
+        If tabUserMode.SelectedIndex <> UserModes.DesignEdit And tabUserMode.SelectedIndex <> UserModes.PulseScope Then Exit Sub
         lastMousePos = eventArgs.Location
         mouseDownPt.X = X
         mouseDownPt.Y = Y
@@ -262,12 +262,12 @@ Partial Friend Class frmMain
         Select Case Index
             Case 1
                 mouseClicked = 1
-                If tabUserMode.SelectedIndex = 2 Then
+                If tabUserMode.SelectedIndex = UserModes.DesignEdit Then
                     If sketching = True Then
                         sketchPulse()
                         Exit Sub
                     End If
-                ElseIf tabUserMode.SelectedIndex = 3 Then
+                ElseIf tabUserMode.SelectedIndex = UserModes.PulseScope Then
                     Exit Sub
                 End If
                 cPoint = currentPulse.findPoint(mouseDownPt)
@@ -333,7 +333,7 @@ Partial Friend Class frmMain
                     tabPulsePlots.Cursor = System.Windows.Forms.Cursors.Arrow
                 End If
             Case 2
-                If tabUserMode.SelectedIndex = 2 Then
+                If tabUserMode.SelectedIndex = UserModes.DesignEdit Then
                     If sketching = True Then
                         DeletePointToolStripMenuItem.Enabled = False
                         InsertPointToolStripMenuItem.Enabled = False
@@ -349,7 +349,7 @@ Partial Friend Class frmMain
                         InsertPointToolStripMenuItem.Enabled = False
                     End If
                     ContextMenuStrip1.Show(tabPulsePlots.PointToScreen(pt), ToolStripDropDownDirection.BelowRight)
-                ElseIf tabUserMode.SelectedIndex = 3 Then
+                ElseIf tabUserMode.SelectedIndex = UserModes.PulseScope Then
                     ContextMenuStrip3.Show(tabPulsePlots.PointToScreen(pt), ToolStripDropDownDirection.BelowRight)
                 End If
                 mousePos.X = X
@@ -370,17 +370,17 @@ Partial Friend Class frmMain
         updateFloatingData(mousePos, False)
 
         ' handle screen click
-        If (Index = 1 And ((tabUserMode.SelectedIndex = 0) Or (tabUserMode.SelectedIndex = 2)) And ((runMode = runModes.cw) Or (runMode = runModes.funcGen And recycleMode = False))) Then
-            If cmdRunPulser.BackColor = Color.Lime And runMode = runModes.funcGen And recycleMode = False And tabUserMode.SelectedIndex = 0 Then
+        If (Index = 1 And ((tabUserMode.SelectedIndex = UserModes.Run) Or (tabUserMode.SelectedIndex = UserModes.DesignEdit)) And ((runMode = runModes.cw) Or (runMode = runModes.funcGen And recycleMode = False))) Then
+            If cmdRunPulser.BackColor = Color.Lime And runMode = runModes.funcGen And recycleMode = False And tabUserMode.SelectedIndex = UserModes.Run Then
                 Exit Sub
-            ElseIf (tabUserMode.SelectedIndex = 2 Or ((tabUserMode.SelectedIndex = 0) And My.Settings.screenClickSetsPower)) Then
+            ElseIf (tabUserMode.SelectedIndex = UserModes.DesignEdit Or ((tabUserMode.SelectedIndex = UserModes.Run) And My.Settings.screenClickSetsPower)) Then
                 setPowerWithMouse(Y)
-                If cwSketchPower And tabUserMode.SelectedIndex = 0 Then setWattage(currentPulse.cwWatts)
+                If cwSketchPower And tabUserMode.SelectedIndex = UserModes.Run Then setWattage(currentPulse.cwWatts)
                 Exit Sub
             End If
         End If
 
-        If tabUserMode.SelectedIndex <> 2 And tabUserMode.SelectedIndex <> 3 Then Exit Sub
+        If tabUserMode.SelectedIndex <> UserModes.DesignEdit And tabUserMode.SelectedIndex <> UserModes.PulseScope Then Exit Sub
         If (Index = 1 And inStretch = True) Then
             updateRefreshRect()
             currentPulse.draw()
@@ -534,10 +534,10 @@ Partial Friend Class frmMain
     Public Sub setRunModes(ByVal newRunMode As runModes)
         ' Buttons 2 and 3 stand for run-mode numbers 4 and 3. Highlighting follows
         ' currentPulse.runMode, not newRunMode.
-        _cmdRunMode_0.BackColor = IIf((currentPulse.runMode = 0), Color.Lime, SystemColors.Control)
-        _cmdRunMode_1.BackColor = IIf((currentPulse.runMode = 1), Color.Lime, SystemColors.Control)
-        _cmdRunMode_2.BackColor = IIf((currentPulse.runMode = 4), Color.Lime, SystemColors.Control)
-        _cmdRunMode_3.BackColor = IIf((currentPulse.runMode = 3), Color.Lime, SystemColors.Control)
+        _cmdRunMode_0.BackColor = IIf((currentPulse.runMode = runModes.Freerun), Color.Lime, SystemColors.Control)
+        _cmdRunMode_1.BackColor = IIf((currentPulse.runMode = runModes.BURST), Color.Lime, SystemColors.Control)
+        _cmdRunMode_2.BackColor = IIf((currentPulse.runMode = runModes.funcGen), Color.Lime, SystemColors.Control)
+        _cmdRunMode_3.BackColor = IIf((currentPulse.runMode = runModes.cw), Color.Lime, SystemColors.Control)
         If newRunMode = runModes.Freerun Or newRunMode = runModes.cw Or newRunMode = runModes.funcGen Then
             cmdPulserMom.Enabled = True
         Else
@@ -581,7 +581,7 @@ Partial Friend Class frmMain
     ''' mode directly.
     ''' </summary>
     Private Sub _cmdRunMode_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmdRunMode_2.Click
-        currentPulse.runMode = 4
+        currentPulse.runMode = runModes.funcGen
         selectRunMode(runModes.funcGen)
     End Sub
 
@@ -594,22 +594,22 @@ Partial Friend Class frmMain
         runPulser(False)
         Select Case theMode
             Case runModes.Freerun
-                currentPulse.runMode = 0
+                currentPulse.runMode = runModes.Freerun
                 runMode = runModes.Freerun
                 testOverlay()
                 cmdExternalCtrl.Enabled = False
             Case runModes.BURST
-                currentPulse.runMode = 1
+                currentPulse.runMode = runModes.BURST
                 runMode = runModes.BURST
                 If Not XTcontrol Then cmdExternalCtrl.Enabled = True
             Case runModes.cw
-                currentPulse.runMode = 3
+                currentPulse.runMode = runModes.cw
                 runMode = runModes.cw
                 setPulseOutMode(3)
                 chkShowFdbk.Enabled = False
                 cmdExternalCtrl.Enabled = False
             Case runModes.funcGen
-                currentPulse.runMode = 4
+                currentPulse.runMode = runModes.funcGen
                 runMode = runModes.funcGen
                 chkShowFdbk.Enabled = False
                 cmdExternalCtrl.Enabled = False

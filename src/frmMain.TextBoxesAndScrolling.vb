@@ -208,7 +208,7 @@ finishEdit:
         createRawArray()
         tbHasFocus = Nothing
         testOverlay()
-        If currentPulse.runMode = 1 Then initPulser()
+        If currentPulse.runMode = runModes.BURST Then initPulser()
     End Sub
 
     Private Sub numericTb_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tbWattsPerVolt.Enter, tbGridPower.Enter, tbGridTime.Enter, tbMinTimeRes.Enter, tbLaserWattage.Enter
@@ -293,7 +293,7 @@ finishEdit:
         tbMinTimeRes.Text = Str(currentPulse.resolution)
         ' The longest pulse is 128000 steps of the resolution. Resolution 2 gives 256000 time
         ' units.
-        maxPW = currentPulse.resolution * 128000
+        maxPW = currentPulse.resolution * MAXRAWPOINTS
         lblMaxPulseWidth.Text = PulseTrainDialog.getTimeString(maxPW)
         ' The grid is forced to the resolution when auto grid is on, or when the grid is finer
         ' than the resolution allows.
@@ -433,7 +433,7 @@ finishEdit:
 
         Try
             Dim lastLocationTime As Int32
-            If tabUserMode.SelectedIndex = 3 Then
+            If tabUserMode.SelectedIndex = UserModes.PulseScope Then
                 ' On tab 3 the feedback trace is fitted. Its length is the sample count times the
                 ' resolution.
                 lastLocationTime = currentPulse.resolution * (UBound(currentPulse.fdbkPulse.fbkPulseVolts) + 1) * xScale
@@ -506,7 +506,7 @@ finishEdit:
     End Sub
 
     Public Sub fit()
-        If tabUserMode.SelectedIndex = 3 Then
+        If tabUserMode.SelectedIndex = UserModes.PulseScope Then
             fitFdbk()
             Exit Sub
         ElseIf Not currentPulse.pulse.Count > 0 Then

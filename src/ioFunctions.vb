@@ -9,8 +9,8 @@ Imports OpenLayers.Base.OpenLayers
 Partial Module ioFunctions
 
     Public plotSize As Integer = 400
-    Public rawVolts(128000) As Double
-    Public rawPulse(128000) As Short
+    Public rawVolts(MAXRAWPOINTS) As Double
+    Public rawPulse(MAXRAWPOINTS) As Short
     ''' <summary>
     ''' Computed once from settings when the module loads, for example 100 W over 10 V gives 10 W
     ''' per volt. Later settings changes do not update it.
@@ -167,7 +167,7 @@ Partial Module ioFunctions
         Dim lccdx As Integer
         Dim I As Integer
         Dim x As Double
-        Dim rv(128000) As Double
+        Dim rv(MAXRAWPOINTS) As Double
         Dim slope As Double
         DisplayTools.pulseEnergy = 0.0#
         rawPtr = -1
@@ -183,10 +183,10 @@ Partial Module ioFunctions
                 If dx = 0 Then
                     If rawPtr < 0 Then
                         rawPtr = rawPtr + 1
-                        If rawPtr > 128000 Then
+                        If rawPtr > MAXRAWPOINTS Then
                             ' The reported limit is 128000 samples times resolution, scaled by
                             ' 0.001 into milliseconds.
-                            MsgBox("You have exceeded the maximum pulse size of" & Str(128000 * frmMain.currentPulse.resolution * 0.001) & " mSec's" & _
+                            MsgBox("You have exceeded the maximum pulse size of" & Str(MAXRAWPOINTS * frmMain.currentPulse.resolution * 0.001) & " mSec's" & _
                             vbCrLf & vbCrLf & "Either go to the Setup tab and increase your minimum" & vbCrLf & _
                             "resolution or decrease the pulse size")
                             Return
@@ -207,8 +207,8 @@ Partial Module ioFunctions
                     End If
                     For I = 0 To dx - 1
                         rawPtr = rawPtr + 1
-                        If rawPtr > 128000 Then
-                            MsgBox("You have exceeded the maximum pulse size of" & Str(128000 * frmMain.currentPulse.resolution * 0.001) & " mSec's" & _
+                        If rawPtr > MAXRAWPOINTS Then
+                            MsgBox("You have exceeded the maximum pulse size of" & Str(MAXRAWPOINTS * frmMain.currentPulse.resolution * 0.001) & " mSec's" & _
                                    vbCrLf & vbCrLf & "Either go to the Setup tab and increase your minimum" & vbCrLf & _
                                    "resolution or decrease the pulse size")
                             Return
