@@ -552,11 +552,11 @@ Partial Friend Class frmMain
         If IsInitializing Then Exit Sub
 
         Select Case tabUserMode.SelectedIndex
-            Case 3 'scope mode
-            Case 2 'pulse scope mode
-            Case 1 'pulse entry mode
-            Case 0 'draw mode
-                ' Only the draw tab reinitialises the pulser, and only when none of the three run
+            Case UserModes.PulseScope
+            Case UserModes.DesignEdit
+            Case UserModes.Setup
+            Case UserModes.Run
+                ' Only the Run tab reinitialises the pulser, and only when none of the three run
                 ' buttons shows the laser running.
                 If (cmdRunPulser.BackColor <> Color.Lime) And (cmdExternalCtrl.BackColor <> Color.Lime) And (cmdRunEnable.BackColor <> Color.Lime) Then initPulser() 'only do this if we are not running laser
         End Select

@@ -110,7 +110,7 @@ Partial Friend Class frmMain
 
             Else
 
-                ' Points move only when an arrow is down and the pulse is not in runMode 4, unless
+                ' Points move only when an arrow is down and the pulse is not in runModes.funcGen, unless
                 ' recycleMode is set.
                 If tabUserMode.SelectedIndex = UserModes.DesignEdit _
                     And Not (currentPulse.runMode = runModes.funcGen And Not recycleMode) _
@@ -150,7 +150,7 @@ Partial Friend Class frmMain
                     Exit Sub
 
                 Else    '"del" key aka "remove"
-                    ' This branch is also reached with no arrow down or while runMode 4 blocks
+                    ' This branch is also reached with no arrow down or while runModes.funcGen blocks
                     ' moves, so Delete and Insert are not gated by run mode.
                     Select Case KeyCode0
                         Case Keys.Delete
@@ -176,7 +176,7 @@ Partial Friend Class frmMain
             Dim inc As Integer = CInt(theRectangle.Height / (_laserPower / _gridSizePower))
 
             ' On tab 2 this is reached only when the edit branch above did not exit, that is in
-            ' sketch mode or while runMode 4 blocks editing. The step is 1 watt, or _gridSizePower
+            ' sketch mode or while runModes.funcGen blocks editing. The step is 1 watt, or _gridSizePower
             ' with Shift.
             If arrows And 4 Then ' up arrow
                 currentPulse.cwWatts += IIf(shiftIsDown <> 0, _gridSizePower, 1)
@@ -242,9 +242,9 @@ Partial Friend Class frmMain
                 tbDataPoint.Focus()
             Case Keys.T
                 Select Case tabUserMode.SelectedIndex
-                    Case 2
+                    Case UserModes.DesignEdit
                         tbTimeSet.Focus()
-                    Case 0
+                    Case UserModes.Run
                 End Select
             Case Keys.W
                 tbWattageSet.Focus()

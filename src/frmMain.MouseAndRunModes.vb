@@ -605,7 +605,7 @@ Partial Friend Class frmMain
             Case runModes.cw
                 currentPulse.runMode = runModes.cw
                 runMode = runModes.cw
-                setPulseOutMode(3)
+                setPulseOutMode(runModes.cw)
                 chkShowFdbk.Enabled = False
                 cmdExternalCtrl.Enabled = False
             Case runModes.funcGen
