@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J16 shapes, J17 pulse train builder, J19 startup options and password, J21 help, hotkeys and
-''' about. The dialogs are modal: a timer answers each one while it is shown.
+''' Shapes, pulse train builder, startup options and password, help, hotkeys and about. The
+''' dialogs are modal: a timer answers each one while it is shown.
 ''' </summary>
 <TestFixture>
 Public Class DialogTests
@@ -61,7 +61,7 @@ Public Class DialogTests
         Return String.Join(" ", s)
     End Function
 
-    ' J16
+    ' shapes
 
     <Test>
     Public Sub ShapesBuildOnePeriodOfTheChosenWaveInFunctionGeneratorMode()
@@ -125,7 +125,7 @@ Public Class DialogTests
         Next
     End Sub
 
-    ' J17
+    ' pulse train builder
 
     <Test>
     Public Sub PulseBuilderAddsTheTrainAfterTheLastPoint()
@@ -188,7 +188,7 @@ Public Class DialogTests
         Assert.That(f.lblMaxPulseWidth.Text, [Is].EqualTo("1.280 S"))
     End Sub
 
-    ' J19
+    ' startup options and password
 
     <Test>
     Public Sub StartupModeChoiceIsKeptInTheSettings()
@@ -281,7 +281,7 @@ Public Class DialogTests
         Assert.That(f.tabUserMode.Enabled, [Is].True)
     End Sub
 
-    ' J21
+    ' help, hotkeys and about
 
     <Test>
     Public Sub HotkeysShowsTheKeysFileFromTheProgramFolder()

@@ -1,4 +1,4 @@
-''' <summary>J2 to J7: drawing and editing the pulse on the Design tab and through the Edit menu.</summary>
+''' <summary>Drawing and editing the pulse on the Design tab and through the Edit menu.</summary>
 <TestFixture>
 Public Class EditingTests
 
@@ -94,7 +94,7 @@ Public Class EditingTests
         Return MainWindow.Part(Of ToolStripMenuItem)(f, name)
     End Function
 
-    ' J2 edit mode
+    ' edit mode
 
     <Test>
     Public Sub ClickAndCtrlClickSelectAndTheDeleteKeyRemoves()
@@ -169,7 +169,7 @@ Public Class EditingTests
         Assert.That(Points(), [Is].EqualTo("0,0 50,20* 100,40 200,40 300,0"))
     End Sub
 
-    ' J3 entry mode and add point
+    ' entry mode and add point
 
     <Test>
     Public Sub AddPointTakesTypedTimeThenPower()
@@ -202,7 +202,7 @@ Public Class EditingTests
         Assert.That(Points(), [Is].EqualTo("0,0 80,30*"))
     End Sub
 
-    ' J4 sketch mode
+    ' sketch mode
 
     <Test>
     Public Sub SketchClicksPlacePointsAndEscapeEndsIt()
@@ -229,7 +229,7 @@ Public Class EditingTests
         Assert.That(f.editMode, [Is].EqualTo(frmMain.editModeValues.EDIT))
     End Sub
 
-    ' J5 clear, add pulse, add space
+    ' clear, add pulse, add space
 
     <Test>
     Public Sub ClearAllLeavesOneSelectedPointAtZero()
@@ -272,7 +272,7 @@ Public Class EditingTests
         Assert.That(Points(), [Is].EqualTo("0,0*"))
     End Sub
 
-    ' J6 stepping and typed values
+    ' stepping and typed values
 
     <Test>
     Public Sub StepButtonsAndKeysMoveThroughThePoints()
@@ -344,7 +344,7 @@ Public Class EditingTests
         Next
     End Sub
 
-    ' J7 Edit menu
+    ' Edit menu
 
     <Test>
     Public Sub CopyPasteAndUndo()

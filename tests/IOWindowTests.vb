@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>J18: the I/O window, File > I/O.</summary>
+''' <summary>The I/O window, File > I/O.</summary>
 <TestFixture>
 Public Class IOWindowTests
 

@@ -1,6 +1,5 @@
 ''' <summary>
-''' The view, setup, pulse-tab, file, export, energy and preference jobs of the main window (J8 to
-''' J13, J20).
+''' The view, setup, pulse-tab, file, export, energy and preference jobs of the main window.
 ''' </summary>
 <TestFixture>
 Public Class ViewAndFileTests
@@ -114,7 +113,7 @@ Public Class ViewAndFileTests
         Return f.currentPulse
     End Function
 
-#Region "J8 grid, snap, zoom, fit, scroll and units"
+#Region "Grid, snap, zoom, fit, scroll and units"
 
     <Test>
     Public Sub GridTurnsOffAndShowsDotsFromTheSetupTabMenusAndKeys()
@@ -213,7 +212,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J9 setup values"
+#Region "Setup values"
 
     <Test>
     Public Sub LaserResolutionAndFeedbackScaleAreTypedOnTheSetupTab()
@@ -251,7 +250,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J10 pulse tabs and notes"
+#Region "Pulse tabs and notes"
 
     <Test>
     Public Sub DeletingAPulseLeavesTheOtherOnItsTab()
@@ -328,7 +327,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J11 files"
+#Region "Files"
 
     <Test>
     Public Sub SaveWritesEveryPulseTab()
@@ -422,7 +421,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J12 exports"
+#Region "Exports"
 
     <Test>
     Public Sub ThePulseExportsInWattsVoltsAndVectors()
@@ -470,7 +469,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J13 energy display"
+#Region "Energy display"
 
     <Test>
     Public Sub EnergyAveragePowerAndDutyCycleShowInTheStatusBar()
@@ -489,7 +488,7 @@ Public Class ViewAndFileTests
 
 #End Region
 
-#Region "J20 colours, tooltips and misc setup"
+#Region "Colours, tooltips and misc setup"
 
     <Test>
     Public Sub ColoursOfThisPulseAndTheDefaultsComeFromTheColourDialog()
