@@ -430,7 +430,7 @@ Partial Friend Class frmMain
             Dim ts As String
             ' Selection width over xScale gives time in microseconds, and height times yScale
             ' gives watts.
-            tx = CDbl(dragRect.Width / xScale)
+            tx = dragRect.Width / xScale
             a = (dragRect.Height * yScale)
             If tabUserMode.SelectedIndex = UserModes.PulseScope AndAlso scopeMeasureMode = measureTypes.frequency Then 'measure frequency between edges
                 ' Frequency is 1 over the time between edges. For example, 1000 µs gives 1000 Hz.

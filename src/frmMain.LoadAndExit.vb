@@ -268,13 +268,11 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub restoreSettings()
-        Dim s As My.MySettings = My.Settings
-
-        With s
+        With My.Settings
             tbSetFrequency.Text = Str(.frequency)
-            _frequency = CDbl(.frequency)
+            _frequency = .frequency
             tbWattsPerVolt.Text = Str(.fdbkWattsPerVolt)
-            _fdbkWattsPerVolt = CDbl(.fdbkWattsPerVolt)
+            _fdbkWattsPerVolt = .fdbkWattsPerVolt
             tbSetBurstCount.Text = Str(.burstCount)
             _burstCount = .burstCount
             tbGridPower.Text = .gridSizePower
