@@ -12,7 +12,6 @@ Partial Friend Class frmMain
 
     Private Sub frmMain_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
 
-        Dim KeyCode0 As Short = eventArgs.KeyCode
         ' The quotient holds every modifier bit, not only Shift: Shift alone gives 1, Control adds
         ' 2 and Alt adds 4, so Ctrl+Shift gives 3.
         shiftIsDown = eventArgs.KeyData \ &H10000 'Shift key is set if "1"
@@ -94,7 +93,7 @@ Partial Friend Class frmMain
                         mousePos.Y += delta / yScale
                     End If
                 Else
-                    Select Case KeyCode0
+                    Select Case eventArgs.KeyCode
                         Case Keys.Enter ' this allows us to keyboard enter a point in sketch mode
                             ' Enter stands in for a click at the sketch cursor by setting
                             ' mouseClicked and mouseReleased.
@@ -152,7 +151,7 @@ Partial Friend Class frmMain
                 Else    '"del" key aka "remove"
                     ' This branch is also reached with no arrow down or while runModes.funcGen blocks
                     ' moves, so Delete and Insert are not gated by run mode.
-                    Select Case KeyCode0
+                    Select Case eventArgs.KeyCode
                         Case Keys.Delete
                             currentPulse.deleteSelection()
                             updateDataPoint(False)
@@ -200,7 +199,7 @@ Partial Friend Class frmMain
 
         End If
 
-        Select Case KeyCode0
+        Select Case eventArgs.KeyCode
 
             Case Keys.PageDown
                 If tabUserMode.SelectedIndex = UserModes.DesignEdit Then cmdNextPrev_Click(cmdNextPrev.Item(1), New System.EventArgs())
