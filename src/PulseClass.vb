@@ -346,10 +346,11 @@ Option Explicit On
     End Function
     '*
     Public Function afterPt(ByVal pt As pulsePoint) As pulsePoint
-        ' A point not in the list has no next point (IndexOf gives -1).
-        If Not pulse.Contains(pt) Then Return Nothing
+        Dim index As Integer = pulse.IndexOf(pt)
+        ' A point not in the list (index -1) has no next point.
+        If index < 0 Then Return Nothing
         Try
-            Return pulse.Item(pulse.IndexOf(pt) + 1)
+            Return pulse.Item(index + 1)
         Catch
             Return Nothing
         End Try
