@@ -24,6 +24,15 @@ Public Class StartTests
         Assert.That(f.tbSetFrequency.Text, [Is].EqualTo(" 25"))
         Assert.That(_frequency, [Is].EqualTo(25))
         Assert.That(MySettings.Default.pulseInFSV, [Is].EqualTo(2.5))
+        ' A setting left at its default keeps it through a save and the next start's load. As on a
+        ' first start, user.config holds nothing for it.
+        With MySettings.Default
+            .PropertyValues.Remove("defaultBkndColor")
+            .PropertyValues.Add(New Configuration.SettingsPropertyValue(.Properties("defaultBkndColor")))
+            .Save()
+            .Reload()
+        End With
+        Assert.That(MySettings.Default.defaultBkndColor, [Is].EqualTo(Color.White))
     End Sub
 
     <Test>
