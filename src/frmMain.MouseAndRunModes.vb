@@ -253,7 +253,7 @@ Partial Friend Class frmMain
         End If
 
         ' Point editing only happens on tabs 2 and 3. A left click on tab 3 just records the
-        ' position.
+        ' position and lets go of a point clicked on tab 2, so a drag there never moves it.
         If tabUserMode.SelectedIndex <> UserModes.DesignEdit And tabUserMode.SelectedIndex <> UserModes.PulseScope Then Exit Sub
         lastMousePos = eventArgs.Location
         mouseDownPt.X = X
@@ -268,6 +268,7 @@ Partial Friend Class frmMain
                         Exit Sub
                     End If
                 ElseIf tabUserMode.SelectedIndex = UserModes.PulseScope Then
+                    pointUnderCursor = Nothing
                     Exit Sub
                 End If
                 cPoint = currentPulse.findPoint(mouseDownPt)

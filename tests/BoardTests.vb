@@ -341,6 +341,12 @@ Public Class BoardTests
     <TestCase("FrequencyToolStripMenuItem1", "10000.00 Hz")>
     Public Sub TheScopesBoxMeasures(ByVal measure As String, ByVal shown As String)
         Dim left = Function(x As Integer, y As Integer) New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+        ' A point clicked on the Design tab first must not be dragged by the box.
+        f.tabUserMode.SelectTab(2)
+        Dim pt = f.currentPulse.pulse(2).plotPosition
+        MainWindow.Run(f, "plotArea_MouseDown", f.currentPulse.plotArea, left(pt.X, pt.Y))
+        MainWindow.Run(f, "plotArea_MouseUp", f.currentPulse.plotArea, left(pt.X, pt.Y))
+        Dim before = f.currentPulse.pulse.ConvertAll(Function(p) p.location)
         f.tabUserMode.SelectTab(3)
         MainWindow.Part(Of ToolStripMenuItem)(f, measure).PerformClick()
         MainWindow.Run(f, "plotArea_MouseDown", f.currentPulse.plotArea, left(50, 100))
@@ -349,6 +355,7 @@ Public Class BoardTests
                    Sub() MainWindow.Run(f, "plotArea_MouseMove", f.currentPulse.plotArea, left(150, 140)),
                    Sub() MainWindow.Run(f, "plotArea_MouseUp", f.currentPulse.plotArea, left(150, 140)))
         Assert.That(MainWindow.Part(Of TextBox)(f, "tbLeftTime").Text, [Is].EqualTo(shown))
+        Assert.That(f.currentPulse.pulse.ConvertAll(Function(p) p.location), [Is].EqualTo(before))
     End Sub
 
     <Test>
